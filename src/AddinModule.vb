@@ -390,6 +390,8 @@ Public Class AddinModule
                 ' With no address configured, no mail is sent and the reminder is left to show
                 ' normally.
                 If strTo = "" Then GoTo Done
+                ' The planner's option "SendMail" (cbSendMail) must be on as well.
+                If GetSetting(appName:="DranoNia", section:="OlEMPlaner2012", key:="SendMail", [Default]:="0") <> "1" Then GoTo Done
 
                 WriteLOG("ReminderMail for " & .Caption & " to: " & strTo)
                 rdoMailItem = gobjRDO.GetDefaultFolder(Redemption.rdoDefaultFolders.olFolderOutbox).Items.Add(Outlook.OlItemType.olMailItem)

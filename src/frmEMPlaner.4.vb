@@ -727,9 +727,9 @@ Partial Public Class frmEMPlaner
                 WriteLOG("Filter/Nothing: " & strDate)
             End If
 
-            If Not olItems2 Is Nothing Then Marshal.ReleaseComObject(olItems2)
+            If Not olItems2 Is Nothing AndAlso Marshal.IsComObject(olItems2) Then Marshal.ReleaseComObject(olItems2)
 
-            If Not olItems1 Is Nothing Then Marshal.ReleaseComObject(olItems1)
+            If Not olItems1 Is Nothing AndAlso Marshal.IsComObject(olItems1) Then Marshal.ReleaseComObject(olItems1)
 
         Catch ex As Exception
             WriteLOG("FindApp: " & ex.Message & If(ex.InnerException Is Nothing, "", ": " & ex.InnerException.Message))

@@ -455,6 +455,7 @@ lblContinue:
             If Err.Number Or Dir(localFile) = "" Then
                 Beep()
                 MsgBoxEx("Fehler beim Updatecheck: " & Err.Description, , eIcons.vbExclamation, , , , txtTitel)
+                FillList()
                 GoTo lblFinish
             End If
         Else

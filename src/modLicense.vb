@@ -30,6 +30,10 @@ Module modLicense
 
     Public LICInfos As tLICInfos
 
+    Enum AgentTypes
+        atInvalid = -1      ' nicht lizenziert
+    End Enum
+
     ''' <summary>
     ''' Recomputed on every InitLICInfos call; the trial, developer, enterprise and individual
     ''' editions also set NetVers.

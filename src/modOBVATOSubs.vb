@@ -994,6 +994,11 @@ Module modOBVATOSubs
         Return (dd)
     End Function
 
+    Public Function GetProgID() As String
+        ' ProgId-Attribut der Klasse AddinModule, z.B. "TaltaNor.AddinModule"
+        Return CType(Attribute.GetCustomAttribute(GetType(AddinModule), GetType(Runtime.InteropServices.ProgIdAttribute)), Runtime.InteropServices.ProgIdAttribute).Value
+    End Function
+
     Public Function FileSysName(ByVal strFName As String) As String
         On Error Resume Next
         Dim strTemp As String

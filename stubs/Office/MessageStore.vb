@@ -123,6 +123,14 @@ Namespace Microsoft.Office.Interop.Outlook
             Save()
         End Sub
 
+        ''' <summary>Moves the item into another folder and writes the store (the spooler's move to sent items).</summary>
+        Public Sub MoveItem(ByVal it As StoreItem, ByVal folder As StoreFolder)
+            If it.Parent IsNot Nothing Then it.Parent.Items.Remove(it)
+            folder.Items.Add(it)
+            it.Parent = folder
+            Save()
+        End Sub
+
         Public Iterator Function AllFolders(Optional ByVal start As StoreFolder = Nothing) As IEnumerable(Of StoreFolder)
             If start Is Nothing Then start = Root
             Yield start

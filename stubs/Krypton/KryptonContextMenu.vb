@@ -1,0 +1,139 @@
+' Stand-in for the Krypton Toolkit (not the real library): KryptonContextMenu and its items.
+' Show raises Opening (CancelEventArgs), then shows the items in a real ContextMenuStrip
+' (.ContextMenuStrip), so a user or a test can click them: check boxes toggle and keep Checked,
+' separators show as lines, check buttons raise their Click. Clicking a check box, or a check
+' button without AutoClose, leaves the menu open.
+Imports System.ComponentModel
+
+Namespace ComponentFactory.Krypton.Toolkit
+
+    Public Class KryptonContextMenu
+        Inherits Component
+        Private m_Clicked As ToolStripItem
+        Public ReadOnly Property Items As New KryptonContextMenuCollection
+        ''' <summary>The strip that shows the items while the menu is open.</summary>
+        Public ReadOnly Property ContextMenuStrip As New ContextMenuStrip With {.ShowCheckMargin = True}
+        Public Event Opening As CancelEventHandler
+
+        Public Sub New()
+            AddHandler ContextMenuStrip.ItemClicked, Sub(s, e) m_Clicked = e.ClickedItem
+            AddHandler ContextMenuStrip.Closing, AddressOf Strip_Closing
+        End Sub
+
+        ''' <summary>Opens the menu at a screen point (a drop button opens it below itself).</summary>
+        Public Sub Show(ByVal caller As Object, ByVal screenPt As Point)
+            Dim e As New CancelEventArgs
+            RaiseEvent Opening(Me, e)
+            If e.Cancel Then Return
+            ContextMenuStrip.Items.Clear()
+            For Each item As KryptonContextMenuItemBase In Items
+                item.AddTo(ContextMenuStrip.Items)
+            Next
+            ContextMenuStrip.Show(screenPt)
+        End Sub
+
+        Private Sub Strip_Closing(ByVal sender As Object, ByVal e As ToolStripDropDownClosingEventArgs)
+            If e.CloseReason = ToolStripDropDownCloseReason.ItemClicked AndAlso m_Clicked IsNot Nothing Then
+                Dim tag As Object = m_Clicked.Tag
+                If TypeOf tag Is KryptonContextMenuCheckBox OrElse
+                   (TypeOf tag Is KryptonContextMenuCheckButton AndAlso Not DirectCast(tag, KryptonContextMenuCheckButton).AutoClose) Then e.Cancel = True
+            End If
+            m_Clicked = Nothing
+        End Sub
+
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing Then ContextMenuStrip.Dispose()
+            MyBase.Dispose(disposing)
+        End Sub
+    End Class
+
+    Public MustInherit Class KryptonContextMenuItemBase
+        Inherits Component
+        Public Property Tag As Object
+        ''' <summary>Adds the strip entries that show this item.</summary>
+        Friend MustOverride Sub AddTo(ByVal items As ToolStripItemCollection)
+    End Class
+
+    Public Class KryptonContextMenuCollection
+        Inherits ObjectModel.Collection(Of KryptonContextMenuItemBase)
+
+        Public Sub AddRange(ByVal items As KryptonContextMenuItemBase())
+            For Each item As KryptonContextMenuItemBase In items
+                Add(item)
+            Next
+        End Sub
+    End Class
+
+    ''' <summary>A group of items shown one after another.</summary>
+    Public Class KryptonContextMenuItems
+        Inherits KryptonContextMenuItemBase
+        Public ReadOnly Property Items As New KryptonContextMenuCollection
+
+        Friend Overrides Sub AddTo(ByVal items As ToolStripItemCollection)
+            For Each item As KryptonContextMenuItemBase In Me.Items
+                item.AddTo(items)
+            Next
+        End Sub
+    End Class
+
+    Public Class KryptonContextMenuItem
+        Inherits KryptonContextMenuItemBase
+        Public Property Text As String
+
+        Friend Overrides Sub AddTo(ByVal items As ToolStripItemCollection)
+            items.Add(New ToolStripMenuItem(Text) With {.Tag = Me})
+        End Sub
+    End Class
+
+    ''' <summary>A separator; Horizontal = False (a new column in Krypton) shows as a line too.</summary>
+    Public Class KryptonContextMenuSeparator
+        Inherits KryptonContextMenuItemBase
+        Public Property Horizontal As Boolean = True
+
+        Friend Overrides Sub AddTo(ByVal items As ToolStripItemCollection)
+            items.Add(New ToolStripSeparator With {.Tag = Me})
+        End Sub
+    End Class
+
+    Public Class KryptonContextMenuCheckBox
+        Inherits KryptonContextMenuItemBase
+        Private m_Checked As Boolean
+        Private m_Item As ToolStripMenuItem
+        Public Property Text As String
+        Public Property ExtraText As String
+        Public Property Image As Image
+
+        Public Property Checked As Boolean
+            Get
+                Return m_Checked
+            End Get
+            Set(ByVal value As Boolean)
+                m_Checked = value
+                If m_Item IsNot Nothing Then m_Item.Checked = value
+            End Set
+        End Property
+
+        Friend Overrides Sub AddTo(ByVal items As ToolStripItemCollection)
+            m_Item = New ToolStripMenuItem(Text, Image) With {.Tag = Me, .CheckOnClick = True, .Checked = m_Checked,
+                                                              .ImageScaling = ToolStripItemImageScaling.None}
+            AddHandler m_Item.CheckedChanged, Sub(s, e) m_Checked = DirectCast(s, ToolStripMenuItem).Checked
+            items.Add(m_Item)
+        End Sub
+    End Class
+
+    Public Class KryptonContextMenuCheckButton
+        Inherits KryptonContextMenuItemBase
+        Public Property Text As String
+        Public Property ButtonStyle As ButtonStyle
+        ''' <summary>True: clicking the button closes the menu.</summary>
+        Public Property AutoClose As Boolean
+        Public Event Click As EventHandler
+
+        Friend Overrides Sub AddTo(ByVal items As ToolStripItemCollection)
+            Dim mi As New ToolStripMenuItem(Text) With {.Tag = Me}
+            AddHandler mi.Click, Sub(s, e) RaiseEvent Click(Me, e)
+            items.Add(mi)
+        End Sub
+    End Class
+
+End Namespace

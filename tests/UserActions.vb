@@ -1,0 +1,106 @@
+' Test helper: answers the program's dialogs as a user would. The program shows its dialogs
+' modally on the test's own thread; a timer on that thread finds the open dialog and hands it to
+' the next queued answer, which clicks or types into it.
+Imports Xunit
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module UserActions
+    Private ReadOnly Pending As New List(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
+    Private WithEvents Poll As Timer
+    Private LastSeen As Form, SeenSince As Date
+
+    ''' <summary>Texts of the dialogs the program showed (title and message), newest last.</summary>
+    Public ReadOnly Shown As New List(Of String)
+
+    ''' <summary>Queues an answer for the next open form that match accepts.</summary>
+    Public Sub Answer(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+        Pending.Add(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(match, act))
+        If Poll Is Nothing Then
+            Poll = New Timer With {.Interval = 50}
+            Poll.Start()
+        End If
+    End Sub
+
+    ''' <summary>Answers the next form of type T.</summary>
+    Public Sub Answer(Of T As Form)(ByVal act As Action(Of T))
+        Answer(Function(f) TypeOf f Is T, Sub(f) act(DirectCast(f, T)))
+    End Sub
+
+    ''' <summary>Answers the next message box (the program's MsgBoxEx or a plain MsgBox) by clicking the button with that text.</summary>
+    Public Sub AnswerMessage(ByVal buttonText As String, Optional ByVal tick As Boolean = False)
+        Answer(Function(f) TypeOf f Is TaltaNor.frmMsgBoxEx OrElse f.GetType().Name = "MessageBoxForm",
+               Sub(f)
+                   If tick Then DirectCast(f, TaltaNor.frmMsgBoxEx).cbDontShow.Checked = True
+                   ClickButton(f, buttonText)
+               End Sub)
+    End Sub
+
+    ''' <summary>Clears the answers that were not used.</summary>
+    Public Sub Reset()
+        Pending.Clear()
+        Shown.Clear()
+    End Sub
+
+    Public ReadOnly Property Unused As Integer
+        Get
+            Return Pending.Count
+        End Get
+    End Property
+
+    Private Sub Poll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Poll.Tick
+        Dim forms As Form() = Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible).Reverse().ToArray()
+        For Each f As Form In forms
+            Dim i As Integer = Pending.FindIndex(Function(p) p.Key(f))
+            If i < 0 Then Continue For
+            Dim act As Action(Of Form) = Pending(i).Value
+            Pending.RemoveAt(i)
+            Shown.Add(f.Text & ": " & MessageText(f))
+            f.BeginInvoke(act, f)
+            Return
+        Next
+        ' A modal dialog that no answer takes is closed after a while, so a test fails instead of hanging.
+        Dim top As Form = forms.FirstOrDefault(Function(f) f.Modal)
+        If top IsNot LastSeen Then LastSeen = top : SeenSince = Now
+        If top IsNot Nothing AndAlso (Now - SeenSince).TotalSeconds > 30 Then
+            Shown.Add("UNANSWERED " & top.Text & ": " & MessageText(top))
+            top.Close()
+        End If
+    End Sub
+
+    ''' <summary>The message a dialog shows: its labels' texts, or a plain message box's text.</summary>
+    Public Function MessageText(ByVal f As Form) As String
+        Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If field IsNot Nothing Then Return CStr(field.GetValue(f))
+        Return String.Join(" ", AllControls(f).OfType(Of Label)().Select(Function(l) l.Text))
+    End Function
+
+    Public Iterator Function AllControls(ByVal root As Control) As IEnumerable(Of Control)
+        For Each c As Control In root.Controls
+            Yield c
+            For Each s As Control In AllControls(c)
+                Yield s
+            Next
+        Next
+    End Function
+
+    ''' <summary>Clicks the visible button whose text (without blanks and ampersands) is text.</summary>
+    Public Sub ClickButton(ByVal root As Control, ByVal text As String)
+        Dim b As ButtonBase = AllControls(root).OfType(Of ButtonBase)().First(
+            Function(x) x.Visible AndAlso Plain(x.Text) = Plain(text))
+        b.PerformClick()
+    End Sub
+
+    Private Function Plain(ByVal s As String) As String
+        Return Replace(Replace(s, "&", ""), vbCrLf, " ").Trim()
+    End Function
+
+    ''' <summary>Lets the program's message loop run for a while, as time passing for a user.</summary>
+    Public Sub Wait(Optional ByVal ms As Integer = 200)
+        Dim t As Date = Now.AddMilliseconds(ms)
+        Do While Now < t
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+End Module
