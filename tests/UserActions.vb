@@ -86,9 +86,9 @@ Public Module UserActions
 
     ''' <summary>Clicks the visible button whose text (without blanks and ampersands) is text.</summary>
     Public Sub ClickButton(ByVal root As Control, ByVal text As String)
-        Dim b As ButtonBase = AllControls(root).OfType(Of ButtonBase)().First(
-            Function(x) x.Visible AndAlso Plain(x.Text) = Plain(text))
-        b.PerformClick()
+        Dim b As Control = AllControls(root).First(
+            Function(x) TypeOf x Is IButtonControl AndAlso x.Visible AndAlso Plain(x.Text) = Plain(text))
+        DirectCast(b, IButtonControl).PerformClick()
     End Sub
 
     Private Function Plain(ByVal s As String) As String

@@ -8,7 +8,7 @@ Imports AddinExpress.MSO
 Imports Microsoft.Office.Core
 Imports Outlook = Microsoft.Office.Interop.Outlook
 
-Module Program
+Public Module Program
 
     <STAThread>
     Sub Main(ByVal args As String())
@@ -23,13 +23,15 @@ Module Program
     End Sub
 
     ''' <summary>Outlook creates a COM add-in by its ProgId. There is no COM here, so the class is
-    ''' looked up by its ProgId attribute (or full name) in the assembly the ProgId names.</summary>
-    Function CreateObject(ByVal progId As String) As Object
+    ''' looked up by its ProgId attribute (or full name) in the assembly the ProgId names, else in
+    ''' the loaded assemblies.</summary>
+    Public Function CreateObject(ByVal progId As String) As Object
+        Dim candidates As IEnumerable(Of Assembly) = AppDomain.CurrentDomain.GetAssemblies().Where(Function(a) Not a.IsDynamic)
         Try
-            Assembly.Load(progId.Split("."c)(0))
+            candidates = {Assembly.Load(progId.Split("."c)(0))}
         Catch ex As IO.FileNotFoundException
         End Try
-        For Each asm As Assembly In AppDomain.CurrentDomain.GetAssemblies().Where(Function(a) Not a.IsDynamic)
+        For Each asm As Assembly In candidates
             For Each t As Type In asm.GetExportedTypes()
                 Dim pa As ProgIdAttribute = Attribute.GetCustomAttribute(t, GetType(ProgIdAttribute))
                 If (pa IsNot Nothing AndAlso pa.Value = progId) OrElse t.FullName = progId Then Return Activator.CreateInstance(t)

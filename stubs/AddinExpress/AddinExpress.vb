@@ -37,9 +37,6 @@ Namespace AddinExpress.MSO
 
     ''' <summary>The button styles, with the values of Office's MsoButtonStyle.</summary>
     Public Enum ADXMsoButtonStyle
-        adxMsoButtonAutomatic = 0
-        adxMsoButtonIcon = 1
-        adxMsoButtonCaption = 2
         adxMsoButtonIconAndCaption = 3
     End Enum
 

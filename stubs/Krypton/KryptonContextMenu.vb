@@ -9,16 +9,10 @@ Namespace ComponentFactory.Krypton.Toolkit
 
     Public Class KryptonContextMenu
         Inherits Component
-        Private m_Clicked As ToolStripItem
         Public ReadOnly Property Items As New KryptonContextMenuCollection
         ''' <summary>The strip that shows the items while the menu is open.</summary>
-        Public ReadOnly Property ContextMenuStrip As New ContextMenuStrip With {.ShowCheckMargin = True}
+        Public ReadOnly Property ContextMenuStrip As ContextMenuStrip = New MenuStrip With {.ShowCheckMargin = True}
         Public Event Opening As CancelEventHandler
-
-        Public Sub New()
-            AddHandler ContextMenuStrip.ItemClicked, Sub(s, e) m_Clicked = e.ClickedItem
-            AddHandler ContextMenuStrip.Closing, AddressOf Strip_Closing
-        End Sub
 
         ''' <summary>Opens the menu at a screen point (a drop button opens it below itself).</summary>
         Public Sub Show(ByVal caller As Object, ByVal screenPt As Point)
@@ -32,19 +26,37 @@ Namespace ComponentFactory.Krypton.Toolkit
             ContextMenuStrip.Show(screenPt)
         End Sub
 
-        Private Sub Strip_Closing(ByVal sender As Object, ByVal e As ToolStripDropDownClosingEventArgs)
-            If e.CloseReason = ToolStripDropDownCloseReason.ItemClicked AndAlso m_Clicked IsNot Nothing Then
-                Dim tag As Object = m_Clicked.Tag
-                If TypeOf tag Is KryptonContextMenuCheckBox OrElse
-                   (TypeOf tag Is KryptonContextMenuCheckButton AndAlso Not DirectCast(tag, KryptonContextMenuCheckButton).AutoClose) Then e.Cancel = True
-            End If
-            m_Clicked = Nothing
-        End Sub
-
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
             If disposing Then ContextMenuStrip.Dispose()
             MyBase.Dispose(disposing)
         End Sub
+
+        ''' <summary>Stays open when the click that closes it came from an item marked KeepOpen.</summary>
+        Private Class MenuStrip
+            Inherits ContextMenuStrip
+            Friend KeepOpen As Boolean
+
+            Protected Overrides Sub OnClosing(ByVal e As ToolStripDropDownClosingEventArgs)
+                If KeepOpen AndAlso e.CloseReason = ToolStripDropDownCloseReason.ItemClicked Then e.Cancel = True
+                KeepOpen = False
+                MyBase.OnClosing(e)
+            End Sub
+        End Class
+
+        ''' <summary>A menu entry; KeepOpen entries (check boxes, buttons without AutoClose) keep the menu open.</summary>
+        Friend Class MenuItem
+            Inherits ToolStripMenuItem
+            Friend KeepOpen As Boolean
+
+            Friend Sub New(ByVal text As String, Optional ByVal image As Image = Nothing)
+                MyBase.New(text, image)
+            End Sub
+
+            Protected Overrides Sub OnClick(ByVal e As EventArgs)
+                If KeepOpen AndAlso TypeOf Owner Is MenuStrip Then DirectCast(Owner, MenuStrip).KeepOpen = True
+                MyBase.OnClick(e)
+            End Sub
+        End Class
     End Class
 
     Public MustInherit Class KryptonContextMenuItemBase
@@ -81,7 +93,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         Public Property Text As String
 
         Friend Overrides Sub AddTo(ByVal items As ToolStripItemCollection)
-            items.Add(New ToolStripMenuItem(Text) With {.Tag = Me})
+            items.Add(New KryptonContextMenu.MenuItem(Text) With {.Tag = Me})
         End Sub
     End Class
 
@@ -98,7 +110,7 @@ Namespace ComponentFactory.Krypton.Toolkit
     Public Class KryptonContextMenuCheckBox
         Inherits KryptonContextMenuItemBase
         Private m_Checked As Boolean
-        Private m_Item As ToolStripMenuItem
+        Private m_Item As KryptonContextMenu.MenuItem
         Public Property Text As String
         Public Property ExtraText As String
         Public Property Image As Image
@@ -114,7 +126,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         End Property
 
         Friend Overrides Sub AddTo(ByVal items As ToolStripItemCollection)
-            m_Item = New ToolStripMenuItem(Text, Image) With {.Tag = Me, .CheckOnClick = True, .Checked = m_Checked,
+            m_Item = New KryptonContextMenu.MenuItem(Text, Image) With {.Tag = Me, .KeepOpen = True, .CheckOnClick = True, .Checked = m_Checked,
                                                               .ImageScaling = ToolStripItemImageScaling.None}
             AddHandler m_Item.CheckedChanged, Sub(s, e) m_Checked = DirectCast(s, ToolStripMenuItem).Checked
             items.Add(m_Item)
@@ -130,7 +142,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         Public Event Click As EventHandler
 
         Friend Overrides Sub AddTo(ByVal items As ToolStripItemCollection)
-            Dim mi As New ToolStripMenuItem(Text) With {.Tag = Me}
+            Dim mi As New KryptonContextMenu.MenuItem(Text) With {.Tag = Me, .KeepOpen = Not AutoClose}
             AddHandler mi.Click, Sub(s, e) RaiseEvent Click(Me, e)
             items.Add(mi)
         End Sub

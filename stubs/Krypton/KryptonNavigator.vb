@@ -28,6 +28,8 @@ Namespace ComponentFactory.Krypton.Navigator
 
         Public Property SelectedPage As KryptonPage
             Get
+                ' Mono can keep a stale index after the tabs were cleared.
+                If MyBase.SelectedIndex < 0 OrElse MyBase.SelectedIndex >= TabPages.Count Then Return Nothing
                 Return TryCast(SelectedTab, KryptonPage)
             End Get
             Set(ByVal value As KryptonPage)

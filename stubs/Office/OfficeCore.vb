@@ -12,15 +12,11 @@ Namespace Microsoft.Office.Core
     End Enum
 
     Public Enum MsoButtonStyle
-        msoButtonAutomatic = 0
-        msoButtonIcon = 1
-        msoButtonCaption = 2
         msoButtonIconAndCaption = 3
     End Enum
 
     ''' <summary>The command bars of one window, by name ("Menu Bar" is always there).</summary>
     Public Class CommandBars
-        Implements IEnumerable
         Private ReadOnly mBars As New List(Of CommandBar) From {New CommandBar With {.Name = "Menu Bar"}}
 
         Default Public ReadOnly Property Item(ByVal index As Object) As CommandBar
@@ -29,10 +25,6 @@ Namespace Microsoft.Office.Core
                 Return mBars(CInt(index) - 1)
             End Get
         End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mBars.GetEnumerator()
-        End Function
     End Class
 
     Public Class CommandBar
@@ -57,12 +49,6 @@ Namespace Microsoft.Office.Core
         Friend Sub Remove(ByVal ctrl As CommandBarControl)
             mItems.Remove(ctrl)
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mItems.Count
-            End Get
-        End Property
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return mItems.ToArray().GetEnumerator()

@@ -10,7 +10,6 @@ Namespace Microsoft.Office.Interop.Outlook
     Public Enum OlItemType
         olMailItem = 0
         olAppointmentItem = 1
-        olPostItem = 6
     End Enum
 
     Public Enum OlSensitivity
@@ -27,7 +26,6 @@ Namespace Microsoft.Office.Interop.Outlook
 
     Public Enum OlDefaultFolders
         olFolderOutbox = 4
-        olFolderSentMail = 5
         olFolderCalendar = 9
     End Enum
 
@@ -128,12 +126,6 @@ Namespace Microsoft.Office.Interop.Outlook
         Public ReadOnly Property EntryID As String
             Get
                 Return mFolder.EntryID
-            End Get
-        End Property
-
-        Public ReadOnly Property Name As String
-            Get
-                Return mFolder.Name
             End Get
         End Property
     End Class
