@@ -35,8 +35,8 @@ Module modKrypton
 
     ''' <summary>
     ''' Setzt den gespeicherten Verlauf ("Gradient", "GradientAngle") auf pnlMain und pnlExtra,
-    ''' zugeordnet wie in ucCommonOptions.clGradients. Ohne Panel bleibt die Optik des Designers;
-    ''' frm selbst folgt der GlobalPaletteMode von gobjKryptonManager.
+    ''' zugeordnet wie in ucCommonOptions.clGradients. Ohne übergebenes Panel gilt das pnlMain von
+    ''' frm; frm selbst folgt der GlobalPaletteMode von gobjKryptonManager.
     ''' </summary>
     Public Sub SetFormOptics(ByVal frm As Form, ByVal pnlMain As KryptonPanel, Optional ByVal pnlExtra As KryptonPanel = Nothing)
         On Error Resume Next
@@ -46,6 +46,7 @@ Module modKrypton
         intGradient = CInt(GetSetting("DranoNia", "OlEMPlaner2012", "Gradient", "-1"))
         If intGradient = -1 Then intGradient = 4
         strAngle = GetSetting("DranoNia", "OlEMPlaner2012", "GradientAngle", "-135")
+        If pnlMain Is Nothing Then pnlMain = TryCast(frm.Controls("pnlMain"), KryptonPanel)
 
         For Each pnl As KryptonPanel In New KryptonPanel() {pnlMain, pnlExtra}
             If pnl IsNot Nothing Then

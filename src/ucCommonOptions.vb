@@ -388,8 +388,9 @@ Public Class ucCommonOptions
 
         Select Case intTaskPal
             Case 0
-                ' Entry 0 follows the current general theme instead of fixing a palette.
-                pm = gobjKryptonManager.GlobalPaletteMode
+                ' Entry 0 follows the current general theme instead of fixing a palette. PaletteMode
+                ' counts one higher than PaletteModeManager (its 0 is Global).
+                pm = gobjKryptonManager.GlobalPaletteMode + 1
             Case 1
                 pm = ComponentFactory.Krypton.Toolkit.PaletteMode.ProfessionalSystem
             Case 2

@@ -53,7 +53,7 @@ Public Module TestHost
     ''' <summary>Opens the planner from the ribbon and runs check on it while it is open, then closes it.</summary>
     Public Sub WithPlanner(ByVal check As Action(Of TaltaNor.frmEMPlaner), Optional ByVal ribbonId As String = "rbtnRunAddIn")
         Dim failure As Exception = Nothing
-        UserActions.Answer(Of TaltaNor.frmEMPlaner)(
+        UserActions.AnswerLoaded(Of TaltaNor.frmEMPlaner)(
             Sub(f)
                 Try
                     check(f)

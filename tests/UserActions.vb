@@ -27,6 +27,19 @@ Public Module UserActions
         Answer(Function(f) TypeOf f Is T, Sub(f) act(DirectCast(f, T)))
     End Sub
 
+    ''' <summary>Answers the next form of type T once its Load has finished: a Load that calls DoEvents lets
+    ''' the poll find the form early, but Application.Idle comes only from the dialog's own message loop.</summary>
+    Public Sub AnswerLoaded(Of T As Form)(ByVal act As Action(Of T))
+        Answer(Of T)(Sub(f)
+                         Dim idle As EventHandler = Nothing
+                         idle = Sub(s, e)
+                                    RemoveHandler Application.Idle, idle
+                                    f.BeginInvoke(act, f)
+                                End Sub
+                         AddHandler Application.Idle, idle
+                     End Sub)
+    End Sub
+
     ''' <summary>Answers the next message box (the program's MsgBoxEx or a plain MsgBox) by clicking the button with that text.</summary>
     Public Sub AnswerMessage(ByVal buttonText As String, Optional ByVal tick As Boolean = False)
         Answer(Function(f) TypeOf f Is TaltaNor.frmMsgBoxEx OrElse f.GetType().Name = "MessageBoxForm",
@@ -94,6 +107,23 @@ Public Module UserActions
     Private Function Plain(ByVal s As String) As String
         Return Replace(Replace(s, "&", ""), vbCrLf, " ").Trim()
     End Function
+
+    ''' <summary>Clicks with the left mouse button at pt in c (move, press, release, click).</summary>
+    Public Sub MouseClick(ByVal c As Control, ByVal pt As Point)
+        For Each name As String In {"OnMouseMove", "OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            Dim m = c.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {GetType(MouseEventArgs)}, Nothing)
+            m.Invoke(c, {New MouseEventArgs(If(name = "OnMouseMove", MouseButtons.None, MouseButtons.Left), 1, pt.X, pt.Y, 0)})
+        Next
+        Wait(50)
+    End Sub
+
+    ''' <summary>Clicks an entry of an open menu with the mouse, opening its submenu first (Mono raises a
+    ''' menu's ItemClicked for a mouse click only, not for PerformClick).</summary>
+    Public Sub ClickMenuItem(ByVal item As ToolStripItem)
+        If TypeOf item.OwnerItem Is ToolStripDropDownItem Then DirectCast(item.OwnerItem, ToolStripDropDownItem).ShowDropDown()
+        Dim b As Rectangle = item.Bounds
+        MouseClick(item.GetCurrentParent(), New Point(b.X + b.Width \ 2, b.Y + b.Height \ 2))
+    End Sub
 
     ''' <summary>Lets the program's message loop run for a while, as time passing for a user.</summary>
     Public Sub Wait(Optional ByVal ms As Integer = 200)

@@ -1,8 +1,8 @@
 ' Stand-in for the Krypton Toolkit (not the real library): KryptonContextMenu and its items.
 ' Show raises Opening (CancelEventArgs), then shows the items in a real ContextMenuStrip
 ' (.ContextMenuStrip), so a user or a test can click them: check boxes toggle and keep Checked,
-' separators show as lines, check buttons raise their Click. Clicking a check box, or a check
-' button without AutoClose, leaves the menu open.
+' separators show as lines (vertical ones start a new column), check buttons raise their Click.
+' Clicking a check box, or a check button without AutoClose, leaves the menu open.
 Imports System.ComponentModel
 
 Namespace ComponentFactory.Krypton.Toolkit
@@ -31,10 +31,34 @@ Namespace ComponentFactory.Krypton.Toolkit
             MyBase.Dispose(disposing)
         End Sub
 
-        ''' <summary>Stays open when the click that closes it came from an item marked KeepOpen.</summary>
+        ''' <summary>Stays open when the click that closes it came from an item marked KeepOpen; a vertical
+        ''' separator starts a new column to the right of the entries before it.</summary>
         Private Class MenuStrip
             Inherits ContextMenuStrip
             Friend KeepOpen As Boolean
+            Private m_Arranging As Boolean
+
+            Protected Overrides Sub OnLayout(ByVal e As LayoutEventArgs)
+                If m_Arranging Then Return
+                m_Arranging = True
+                MyBase.OnLayout(e)
+                ' The entries come stacked in one column; each column after a break moves up beside the last.
+                Dim w As Integer = 0, col As Integer = 0, shift As Integer = -1, bottom As Integer = 0
+                For Each item As ToolStripItem In Items
+                    If item.Available Then w = Math.Max(w, item.Width)
+                Next
+                For Each item As ToolStripItem In Items
+                    If TypeOf item.Tag Is KryptonContextMenuSeparator AndAlso Not DirectCast(item.Tag, KryptonContextMenuSeparator).Horizontal Then
+                        col += 1 : shift = -1
+                    ElseIf item.Available AndAlso item.Owner Is Me Then
+                        If shift < 0 Then shift = item.Bounds.Y - Padding.Top
+                        SetItemLocation(item, New Point(item.Bounds.X + col * w, item.Bounds.Y - shift))
+                        bottom = Math.Max(bottom, item.Bounds.Bottom)
+                    End If
+                Next
+                If col > 0 Then Size = New Size(Width + col * w, bottom + Padding.Bottom)
+                m_Arranging = False
+            End Sub
 
             Protected Overrides Sub OnClosing(ByVal e As ToolStripDropDownClosingEventArgs)
                 If KeepOpen AndAlso e.CloseReason = ToolStripDropDownCloseReason.ItemClicked Then e.Cancel = True
@@ -55,6 +79,11 @@ Namespace ComponentFactory.Krypton.Toolkit
             Protected Overrides Sub OnClick(ByVal e As EventArgs)
                 If KeepOpen AndAlso TypeOf Owner Is MenuStrip Then DirectCast(Owner, MenuStrip).KeepOpen = True
                 MyBase.OnClick(e)
+            End Sub
+
+            ' After a mouse click (Click has run) Mono's entry hides its menu here.
+            Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+                If Not KeepOpen Then MyBase.OnMouseUp(e)
             End Sub
         End Class
     End Class
@@ -97,13 +126,13 @@ Namespace ComponentFactory.Krypton.Toolkit
         End Sub
     End Class
 
-    ''' <summary>A separator; Horizontal = False (a new column in Krypton) shows as a line too.</summary>
+    ''' <summary>A separator line; Horizontal = False starts a new column instead.</summary>
     Public Class KryptonContextMenuSeparator
         Inherits KryptonContextMenuItemBase
         Public Property Horizontal As Boolean = True
 
         Friend Overrides Sub AddTo(ByVal items As ToolStripItemCollection)
-            items.Add(New ToolStripSeparator With {.Tag = Me})
+            items.Add(New ToolStripSeparator With {.Tag = Me, .Available = Horizontal})
         End Sub
     End Class
 

@@ -3,7 +3,7 @@
 ' KryptonPanel a Panel, ...). Palette and state values are kept (see KryptonPalette.vb). Real
 ' behaviour: Text and Values.Text are one value, a drop button opens its menu, a colour button
 ' lets the user pick a colour, ButtonSpecAny buttons beside a combo box are clickable buttons,
-' KryptonTextBox and KryptonComboBox wrap an inner TextBox/ComboBox.
+' KryptonTextBox and KryptonComboBox wrap an inner TextBox/ComboBox, the grid sorts through SortCompare.
 Imports System.ComponentModel
 
 Namespace ComponentFactory.Krypton.Toolkit
@@ -354,11 +354,28 @@ Namespace ComponentFactory.Krypton.Toolkit
         Public Property AllowButtonSpecToolTips As Boolean
     End Class
 
+    ''' <summary>A DataGridView that sorts as WinForms does: rows are compared through SortCompare
+    ''' (RowIndex1/2 are the positions before sorting), which Mono's grid does not raise.</summary>
     Public Class KryptonDataGridView
         Inherits DataGridView
         Public ReadOnly Property StateCommon As New PaletteState
         Public Property HideOuterBorders As Boolean
         Public Property PaletteMode As PaletteMode
+
+        Public Overrides Sub Sort(ByVal column As DataGridViewColumn, ByVal direction As ListSortDirection)
+            MyBase.Sort(column, direction)
+            Dim sign As Integer = If(direction = ListSortDirection.Ascending, 1, -1)
+            Dim order As List(Of Integer) = Enumerable.Range(0, Rows.Count).ToList()
+            order.Sort(Function(a, b)
+                           If a = b Then Return 0
+                           Dim e As New DataGridViewSortCompareEventArgs(column, Rows(a).Cells(column.Index).Value, Rows(b).Cells(column.Index).Value, a, b)
+                           OnSortCompare(e)
+                           Return If(e.Handled, sign * e.SortResult, a - b)
+                       End Function)
+            Dim sorted As DataGridViewRow() = order.Select(Function(i) Rows(i)).ToArray()
+            Rows.Clear()
+            Rows.AddRange(sorted)
+        End Sub
     End Class
 
     Public Class KryptonDataGridViewCheckBoxColumn

@@ -12,6 +12,7 @@ Namespace ComponentFactory.Krypton.Navigator
         Inherits TabControl
         Implements ISupportInitialize
         Private m_Syncing As Boolean
+        Private m_Leaving As KryptonPage ' while Selecting runs, Krypton still shows the page being left as SelectedPage
         Public ReadOnly Property Pages As KryptonPageCollection
         Public ReadOnly Property Bar As New NavigatorBar
         Public ReadOnly Property Button As New NavigatorButton
@@ -28,6 +29,7 @@ Namespace ComponentFactory.Krypton.Navigator
 
         Public Property SelectedPage As KryptonPage
             Get
+                If m_Leaving IsNot Nothing Then Return m_Leaving
                 ' Mono can keep a stale index after the tabs were cleared.
                 If MyBase.SelectedIndex < 0 OrElse MyBase.SelectedIndex >= TabPages.Count Then Return Nothing
                 Return TryCast(SelectedTab, KryptonPage)
@@ -48,12 +50,18 @@ Namespace ComponentFactory.Krypton.Navigator
             End Set
         End Property
 
+        Protected Overrides Sub OnDeselecting(ByVal e As TabControlCancelEventArgs)
+            MyBase.OnDeselecting(e)
+            If Not m_Syncing AndAlso Not e.Cancel Then m_Leaving = TryCast(e.TabPage, KryptonPage)
+        End Sub
+
         Protected Overrides Sub OnSelecting(ByVal e As TabControlCancelEventArgs)
             If Not m_Syncing AndAlso e.Action = TabControlAction.Selecting AndAlso TypeOf e.TabPage Is KryptonPage Then
                 Dim pe As New KryptonPageCancelEventArgs(DirectCast(e.TabPage, KryptonPage), Pages.IndexOf(DirectCast(e.TabPage, KryptonPage)))
                 RaiseEvent Selecting(Me, pe)
                 e.Cancel = pe.Cancel
             End If
+            m_Leaving = Nothing
             MyBase.OnSelecting(e)
         End Sub
 

@@ -198,7 +198,10 @@ Namespace Microsoft.Office.Interop.Outlook
         Public Sub Save()
             Directory.CreateDirectory(Path.GetDirectoryName(FilePath))
             Dim doc As New XDocument(<store name=<%= Name %> id=<%= StoreID %>><%= WriteFolder(Root) %></store>)
-            doc.Save(FilePath)
+            ' Line breaks in texts (a body's CR LF) are kept as written; a plain save would leave only LF.
+            Using w As Xml.XmlWriter = Xml.XmlWriter.Create(FilePath, New Xml.XmlWriterSettings With {.Indent = True, .NewLineHandling = Xml.NewLineHandling.Entitize})
+                doc.Save(w)
+            End Using
         End Sub
 
         Private Function WriteFolder(ByVal f As StoreFolder) As XElement

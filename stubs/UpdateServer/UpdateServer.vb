@@ -9,7 +9,7 @@
 ' The program's fixed names reach it through the hosts line
 '   127.0.0.1 www.download-server.example www.upload-server.example
 ' (the download may instead go through the program's proxy setting "127.0.0.1:<http-port>").
-' Runs until Ctrl+C or kill.
+' Runs until Ctrl+C or kill; a test can run it in its own process with Start and Stop.
 
 Imports System.IO
 Imports System.Net
@@ -17,42 +17,67 @@ Imports System.Net.Sockets
 Imports System.Text
 Imports System.Threading
 
-Module UpdateServer
+Public Module UpdateServer
     Const UpdatePath As String = "/EMPlaner2012/Update.dat"
     Private ReadOnly Gate As New Object
     Private DataFile As String
     Private FtpUser As String = ""
     Private FtpPassword As String = ""
+    Private Listeners As TcpListener()
 
     Sub Main(args As String())
-        Dim dataDir As String = "", httpPort As Integer = 80, ftpPort As Integer = 21
+        Dim dataDir As String = "", httpPort As Integer = 80, ftpPort As Integer = 21, user As String = "", password As String = ""
         For i As Integer = 0 To args.Length - 2 Step 2
             Select Case args(i)
                 Case "--data" : dataDir = args(i + 1)
                 Case "--http-port" : httpPort = CInt(args(i + 1))
                 Case "--ftp-port" : ftpPort = CInt(args(i + 1))
-                Case "--user" : FtpUser = args(i + 1)
-                Case "--password" : FtpPassword = args(i + 1)
+                Case "--user" : user = args(i + 1)
+                Case "--password" : password = args(i + 1)
             End Select
         Next
-        If dataDir = "" Or FtpUser = "" Or FtpPassword = "" Then
+        If dataDir = "" Or user = "" Or password = "" Then
             Console.Error.WriteLine("usage: mono UpdateServer.exe --data DIR [--http-port 80] [--ftp-port 21] --user NAME --password PASS")
             Environment.Exit(2)
         End If
+        Start(dataDir, httpPort, ftpPort, user, password)
+        Console.WriteLine("UpdateServer: HTTP 127.0.0.1:{0}, FTP 127.0.0.1:{1}, file {2}", httpPort, ftpPort, DataFile)
+        Thread.Sleep(Timeout.Infinite)
+    End Sub
+
+    ''' <summary>Starts the HTTP and FTP listeners on loopback, each served on a background thread.</summary>
+    Public Sub Start(dataDir As String, httpPort As Integer, ftpPort As Integer, user As String, password As String)
+        FtpUser = user
+        FtpPassword = password
         Directory.CreateDirectory(dataDir)
         DataFile = Path.Combine(Path.GetFullPath(dataDir), "Update.dat")
         Dim http As New TcpListener(IPAddress.Loopback, httpPort), ftp As New TcpListener(IPAddress.Loopback, ftpPort)
+        Listeners = {http, ftp}
+        ' A restart binds again at once, even while closed connections of the last run linger (TIME_WAIT).
+        http.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+        ftp.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
         http.Start()
         ftp.Start()
-        Console.WriteLine("UpdateServer: HTTP 127.0.0.1:{0}, FTP 127.0.0.1:{1}, file {2}", httpPort, ftpPort, DataFile)
         Dim t As New Thread(Sub() AcceptLoop(ftp, AddressOf ServeFtp)) With {.IsBackground = True}
         t.Start()
-        AcceptLoop(http, AddressOf ServeHttp)
+        t = New Thread(Sub() AcceptLoop(http, AddressOf ServeHttp)) With {.IsBackground = True}
+        t.Start()
+    End Sub
+
+    ''' <summary>Stops both listeners (open connections end on their own).</summary>
+    Public Sub [Stop]()
+        Listeners(0).Stop()
+        Listeners(1).Stop()
     End Sub
 
     Private Sub AcceptLoop(listener As TcpListener, serve As Action(Of TcpClient))
         Do
-            Dim client As TcpClient = listener.AcceptTcpClient()
+            Dim client As TcpClient
+            Try
+                client = listener.AcceptTcpClient()
+            Catch ex As Exception ' Stop
+                Exit Sub
+            End Try
             client.ReceiveTimeout = 60000
             Dim t As New Thread(Sub()
                                     Try
