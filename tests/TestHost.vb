@@ -50,13 +50,15 @@ Public Module TestHost
         Addin.OnRibbonClick(id)
     End Sub
 
-    ''' <summary>Opens the planner from the ribbon and runs check on it while it is open, then closes it.</summary>
+    ''' <summary>Opens the planner from the ribbon and runs check on it once its Load has ended (its
+    ''' Startup flag is cleared; Load pumps messages and may show messages itself), then closes it.</summary>
     Public Sub WithPlanner(ByVal check As Action(Of TaltaNor.frmEMPlaner), Optional ByVal ribbonId As String = "rbtnRunAddIn")
         Dim failure As Exception = Nothing
-        UserActions.AnswerLoaded(Of TaltaNor.frmEMPlaner)(
+        Dim loading As Reflection.FieldInfo = GetType(TaltaNor.frmEMPlaner).GetField("Startup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        UserActions.Answer(Function(f) TypeOf f Is TaltaNor.frmEMPlaner AndAlso Not CBool(loading.GetValue(f)),
             Sub(f)
                 Try
-                    check(f)
+                    check(DirectCast(f, TaltaNor.frmEMPlaner))
                 Catch ex As Exception
                     failure = ex
                 End Try
