@@ -170,7 +170,8 @@ Public Class clsLICCheck
                           Or System.Windows.Forms.SystemInformation.TerminalServerSession
 
     Catch ex As Exception
-
+      ' Mailslots that could not be opened leave the timer off, as above.
+      If Not tmrCheck Is Nothing Then tmrCheck.Enabled = False
     End Try
 
   End Sub

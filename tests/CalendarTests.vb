@@ -161,6 +161,8 @@ Public Class CalendarTests
                                                                Sub(d)
                                                                    Dim tv As TreeView = UserActions.AllControls(d).OfType(Of TreeView).Single()
                                                                    tv.SelectedNode = tv.Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "Kalender").Nodes(0)
+                                                                   ' At a user's pace: longer than the licence check's 3-second timer.
+                                                                   If button = "OK" Then UserActions.Wait(4000)
                                                                    UserActions.ClickButton(d, button)
                                                                End Sub)
                                         End Sub
