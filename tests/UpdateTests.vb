@@ -230,9 +230,13 @@ Public Class UpdateTests
                       saves.Add(IO.File.ReadAllText(dat))
                       DoubleClick(f.dgvGames, 0, "dgvTV")
                       saves.Add(IO.File.ReadAllText(dat))
-                      f.dgvGames.CurrentCell = f.dgvGames.Rows(24).Cells("dgvPlayers1") ' as the right click's CellMouseDown does
-                      f.cmsPlayers.Show(f.dgvGames, New Point(50, 50))
+                      f.dgvGames.CurrentCell = f.dgvGames.Rows(24).Cells("dgvGroup") ' scrolls the game into view
+                      UserActions.Wait()
+                      Dim r As Rectangle = f.dgvGames.GetCellDisplayRectangle(f.dgvPlayers1.Index, 24, False)
+                      UserActions.RightClick(f.dgvGames, New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+                      Assert.True(f.cmsPlayers.Visible)
                       UserActions.ClickMenuItem(f.cmsPlayers.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Deutschland"))
+                      Assert.Equal("Deutschland", Games(f)(24).Split(" "c)(0))
                       saves.Add(IO.File.ReadAllText(dat))
                   End Sub)
         Assert.Equal({"Update-Modus False False", "Normal-Modus True True"}, modes)

@@ -117,6 +117,14 @@ Public Module UserActions
         Wait(50)
     End Sub
 
+    ''' <summary>Clicks with the right mouse button at pt in c through the X server, as a user does: Mono opens
+    ''' a context menu on the button's release there, which raised events do not give.</summary>
+    Public Sub RightClick(ByVal c As Control, ByVal pt As Point)
+        Dim p As Point = c.PointToScreen(pt)
+        Process.Start("xdotool", String.Format("mousemove {0} {1} click 3", p.X, p.Y)).WaitForExit()
+        Wait(300)
+    End Sub
+
     ''' <summary>Clicks an entry of an open menu with the mouse, opening its submenu first (Mono raises a
     ''' menu's ItemClicked for a mouse click only, not for PerformClick).</summary>
     Public Sub ClickMenuItem(ByVal item As ToolStripItem)

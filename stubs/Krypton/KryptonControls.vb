@@ -4,6 +4,9 @@
 ' behaviour: Text and Values.Text are one value, a drop button opens its menu, a colour button
 ' lets the user pick a colour, ButtonSpecAny buttons beside a combo box are clickable buttons,
 ' KryptonTextBox and KryptonComboBox wrap an inner TextBox/ComboBox, the grid sorts through SortCompare.
+' Where Mono's controls lack a .NET behaviour the forms rely on, the class here supplies it: a group
+' box's panel fills it, a button's text that does not fit is still drawn, a right click on a grid
+' cell opens its column's menu, a check box cell shows a number put into it as ticked or not.
 Imports System.ComponentModel
 
 Namespace ComponentFactory.Krypton.Toolkit
@@ -39,9 +42,30 @@ Namespace ComponentFactory.Krypton.Toolkit
         Public ReadOnly Property StatePressed As New PaletteState
         Public ReadOnly Property StateTracking As New PaletteState
         Public Property ButtonStyle As ButtonStyle
+        Private m_OwnText As Boolean
 
         Public Sub New()
             Values = New ContentValues(Me)
+        End Sub
+
+        Public Overrides Property Text As String
+            Get
+                Return If(m_OwnText, "", MyBase.Text)
+            End Get
+            Set(ByVal value As String)
+                MyBase.Text = value
+            End Set
+        End Property
+
+        ''' <summary>Mono's button draws no text that does not fit on one line within its 4-pixel border;
+        ''' such a text is drawn here, clipped at the edges, as Krypton draws it.</summary>
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            Dim flags As TextFormatFlags = TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter
+            Dim needed As Size = TextRenderer.MeasureText(Text, Font, Size.Empty, flags)
+            m_OwnText = needed.Width > ClientSize.Width - Padding.Horizontal - 8 OrElse needed.Height > ClientSize.Height - Padding.Vertical - 8
+            MyBase.OnPaint(e)
+            If m_OwnText Then TextRenderer.DrawText(e.Graphics, MyBase.Text, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText), flags)
+            m_OwnText = False
         End Sub
     End Class
 
@@ -156,6 +180,13 @@ Namespace ComponentFactory.Krypton.Toolkit
         Public Sub New()
             Values = New ContentValues(Me)
             Controls.Add(Panel)
+        End Sub
+
+        ''' <summary>The panel fills the box at every size, also one set while layout is suspended
+        ''' (Mono does not lay the docked panel out again after ResumeLayout(False)).</summary>
+        Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
+            MyBase.OnSizeChanged(e)
+            If Panel IsNot Nothing Then Panel.Bounds = DisplayRectangle
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -293,7 +324,7 @@ Namespace ComponentFactory.Krypton.Toolkit
     ''' <summary>A small extra button of a control; shown as a real Button that raises Click.</summary>
     Public Class ButtonSpecAny
         Inherits Component
-        Friend ReadOnly Button As New System.Windows.Forms.Button With {.AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink,
+        Friend ReadOnly Button As New KryptonButton With {.AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink,
                                                    .MinimumSize = New Size(20, 0), .Dock = DockStyle.Right}
         Private m_UniqueName As String
         Public Event Click As EventHandler
@@ -361,6 +392,30 @@ Namespace ComponentFactory.Krypton.Toolkit
         Public ReadOnly Property StateCommon As New PaletteState
         Public Property HideOuterBorders As Boolean
         Public Property PaletteMode As PaletteMode
+        Private m_Menu As ContextMenuStrip
+
+        ''' <summary>The grid's own menu. A right click on a cell opens its column's menu where the column
+        ''' has one, as on .NET (Mono's grid always opens its own).</summary>
+        Public Shadows Property ContextMenuStrip As ContextMenuStrip
+            Get
+                Return m_Menu
+            End Get
+            Set(ByVal value As ContextMenuStrip)
+                m_Menu = value
+                MyBase.ContextMenuStrip = value
+            End Set
+        End Property
+
+        ''' <summary>The menu is put in place before the mouse-down is handled: its handlers may pump
+        ''' messages, in which Mono already opens the menu on the button's release.</summary>
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            If e.Button = MouseButtons.Right Then
+                Dim hit As HitTestInfo = HitTest(e.X, e.Y)
+                Dim menu As ContextMenuStrip = If(hit.Type = DataGridViewHitTestType.Cell, Columns(hit.ColumnIndex).ContextMenuStrip, Nothing)
+                MyBase.ContextMenuStrip = If(menu, m_Menu)
+            End If
+            MyBase.OnMouseDown(e)
+        End Sub
 
         Public Overrides Sub Sort(ByVal column As DataGridViewColumn, ByVal direction As ListSortDirection)
             MyBase.Sort(column, direction)
@@ -380,6 +435,21 @@ Namespace ComponentFactory.Krypton.Toolkit
 
     Public Class KryptonDataGridViewCheckBoxColumn
         Inherits DataGridViewCheckBoxColumn
+
+        Public Sub New()
+            CellTemplate = New KryptonDataGridViewCheckBoxCell
+        End Sub
+    End Class
+
+    ''' <summary>A check box cell that keeps a number put into it as the Boolean it stands for: .NET draws
+    ''' a non-zero number ticked, Mono's cell draws Boolean values only.</summary>
+    Friend Class KryptonDataGridViewCheckBoxCell
+        Inherits DataGridViewCheckBoxCell
+
+        Protected Overrides Function SetValue(ByVal rowIndex As Integer, ByVal value As Object) As Boolean
+            If TypeOf value Is Integer Then value = CBool(value)
+            Return MyBase.SetValue(rowIndex, value)
+        End Function
     End Class
 
 End Namespace
