@@ -346,6 +346,7 @@ Public Class AddinModule
             .pgPlaner.Visible = False
             .regMain.SelectedPage = .pgOptions
             .ShowDialog()
+            .Dispose()
         End With
 
         Windows.Forms.Cursor.Current = Cursors.Default
@@ -394,6 +395,7 @@ Public Class AddinModule
                 If GetSetting(appName:="DranoNia", section:="OlEMPlaner2012", key:="SendMail", [Default]:="0") <> "1" Then GoTo Done
 
                 WriteLOG("ReminderMail for " & .Caption & " to: " & strTo)
+                Err.Clear()
                 rdoMailItem = gobjRDO.GetDefaultFolder(Redemption.rdoDefaultFolders.olFolderOutbox).Items.Add(Outlook.OlItemType.olMailItem)
 
                 rdoMailItem.To = strTo
@@ -401,9 +403,9 @@ Public Class AddinModule
                 rdoMailItem.Body = vbCrLf & "Erinnerungsmail von " & txtTitel & "..."
                 rdoMailItem.Send()
 
-                ' The reminder is dismissed after the mail is sent, so it does not also pop up in
-                ' Outlook.
-                .Dismiss()
+                ' The reminder is dismissed once the mail is sent, so it does not also pop up in
+                ' Outlook. If the mail could not be sent, the reminder shows.
+                If Err.Number = 0 Then .Dismiss()
             End If
             DoEvents()
         End With

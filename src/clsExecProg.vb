@@ -117,6 +117,7 @@ Public Class clsExecProg
             .StartInfo.WindowStyle = ep_WinMode
             .StartInfo.ErrorDialog = True
 
+            ep_Error = True
             ep_Error = Not .Start()
             If ep_Error Or .HasExited Then ep_ErrorNum = .ExitCode
         End With

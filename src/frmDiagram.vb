@@ -108,7 +108,7 @@ Public Class frmDiagram
             dgv = CType(hdr.Panel.Controls("dgvGroup" & Chr(i)), ComponentFactory.Krypton.Toolkit.KryptonDataGridView)
 
             dgv.AutoResizeRows(DataGridViewAutoSizeRowsMode.AllCells)
-            dgv.AutoResizeColumns(DataGridViewAutoSizeRowsMode.AllCells)
+            dgv.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
         Next i
     End Sub
 

@@ -112,8 +112,9 @@ Partial Public Class frmEMPlaner
                             strDecode = strTemp
                             ' Starts from the player's group letter and collects every game that
                             ' refers to the current codes. The knockout codes (longer than one
-                            ' character) found on each pass become the next pass's codes, until a
-                            ' pass finds none. An index may be added more than once.
+                            ' character) found on each pass, other than the code that found them,
+                            ' become the next pass's codes, until a pass finds none. An index may be
+                            ' added more than once.
                             Do
                                 arrDecode = Split(strDecode, ";")
                                 strTemp1 = ""
@@ -126,7 +127,7 @@ Partial Public Class frmEMPlaner
                                         ' tests match regardless of player.
                                         If arrSplit(2) = "~S" & arrDecode(i) Or arrSplit(2) = "~V" & arrDecode(i) Or arrSplit(3) = "~S" & arrDecode(i) Or arrSplit(3) = "~V" & arrDecode(i) Or arrDecode(i) = arrSplit(4) And (arrSplit(2) = strTemp2 Or arrSplit(3) = strTemp2) Then
                                             strMatchGames = strMatchGames & j & ";"
-                                            If Len(arrSplit(4)) <> 1 Then strTemp1 = strTemp1 & arrSplit(4) & ";"
+                                            If Len(arrSplit(4)) <> 1 And arrSplit(4) <> arrDecode(i) Then strTemp1 = strTemp1 & arrSplit(4) & ";"
                                         End If
                                     Next
                                 Next

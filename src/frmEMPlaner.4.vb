@@ -578,7 +578,7 @@ Partial Public Class frmEMPlaner
     End Sub
 
     Private Sub dgvGames_CellDoubleClick(sender As Object, _
-                                         e As DataGridViewCellEventArgs) Handles dgvGames.CellContentDoubleClick, dgvGames.CellDoubleClick
+                                         e As DataGridViewCellEventArgs) Handles dgvGames.CellDoubleClick
         On Error Resume Next
 
         If Not EnterpriseVers Then

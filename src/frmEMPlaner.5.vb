@@ -147,6 +147,8 @@ Partial Public Class frmEMPlaner
                 .BusyStatus = clDispAs.SelectedIndex
                 If cbPrivate.Checked Then
                     .Sensitivity = Outlook.OlSensitivity.olPrivate
+                Else
+                    .Sensitivity = Outlook.OlSensitivity.olNormal
                 End If
 
                 .Save()
@@ -499,7 +501,7 @@ lblContinue:
                 DoEvents()
                 NewLine = sr.ReadLine()
                 NewLine = Decrypt(NewLine, "EMPlaner")
-                If NewLine <> arrGames.Item(i) Then
+                If NewLine <> "" And NewLine <> arrGames.Item(i) Then
                     arrGames.Item(i) = NewLine
                     arrUpdated(i) = True
                     arrSelected(i) = True

@@ -36,7 +36,9 @@ Public Class frmInfoBar
     ''' </summary>
     Private Const idTimer As Integer = 77777
 
-    Private Delegate Sub dMyTimerProc()
+    Private Delegate Sub dMyTimerProc(ByVal hWnd As IntPtr, ByVal uMsg As Integer, ByVal nIDEvent As IntPtr, ByVal dwTime As Integer)
+    ' Kept here so that the timer's callback is not collected while the timer runs.
+    Private m_TimerProc As dMyTimerProc = AddressOf MyTimerProc
 
     Public Sub MyTimerProc()
         On Error Resume Next
@@ -44,7 +46,7 @@ Public Class frmInfoBar
         ' The 10 ms timer is re-armed under the same id, so only one such timer is active at a
         ' time.
         KillTimer(Me.Handle, idTimer)
-        SetTimer(Me.Handle, idTimer, 10, AddressOf MyTimerProc)
+        SetTimer(Me.Handle, idTimer, 10, m_TimerProc)
 
     End Sub
 

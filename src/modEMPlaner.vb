@@ -190,7 +190,8 @@ Module modEMPlaner
 
     ''' <summary>
     ''' Exactly arrGames.Count lines are read back and replace entries by position, so the file must
-    ''' come from SaveData for the same schedule. Without a file the built-in schedule stays.
+    ''' come from SaveData for the same schedule. Without a file the built-in schedule stays, and so
+    ''' does each entry whose line is missing or cannot be read.
     ''' </summary>
     Public Sub LoadData()
         On Error Resume Next
@@ -204,8 +205,9 @@ Module modEMPlaner
         If Dir(strDat) <> vbNullString Then
             sr = New StreamReader(strDat)
             For ifi = 0 To arrGames.Count - 1
+                rdSD = ""
                 rdSD = Decrypt(sr.ReadLine(), "EMPlaner")
-                arrGames(ifi) = rdSD
+                If rdSD <> "" Then arrGames(ifi) = rdSD
             Next
             sr.Close()
             sr = Nothing
@@ -309,6 +311,7 @@ Module modEMPlaner
 
             'Image (Quelle) in neuen kleinen Zeichebereich zeichnen
             gDest.DrawImage(bmpSource, 0, 0, bmpDest.Width + 1, bmpDest.Height + 1)
+            gDest.Dispose() : bmpSource.Dispose()
 
             Return bmpDest
 

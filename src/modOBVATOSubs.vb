@@ -2,8 +2,8 @@ Imports ComponentFactory.Krypton.Toolkit
 Imports ComponentFactory.Krypton.Navigator
 
 Module modOBVATOSubs
-    Private Declare Function GetSystemMenu Lib "user32" (ByVal hwnd As Long, ByVal bRevert As Long) As Long
-    Private Declare Function EnableMenuItem Lib "user32" (ByVal hMenu As Long, ByVal wIDEnableItem As Long, ByVal wEnable As Long) As Long
+    Private Declare Function GetSystemMenu Lib "user32" (ByVal hwnd As IntPtr, ByVal bRevert As Integer) As IntPtr
+    Private Declare Function EnableMenuItem Lib "user32" (ByVal hMenu As IntPtr, ByVal wIDEnableItem As Integer, ByVal wEnable As Integer) As Integer
     Private Const SC_CLOSE As Integer = &HF060
     Private Const MF_GRAYED As Integer = &H1
 
@@ -221,7 +221,7 @@ Module modOBVATOSubs
 
 
         If sParameters = "" And sDefaultDir = "" Then
-            lRtn1 = ShellExecuteForExplore(CType(Owner, IntPtr), sOperation, sFile, CType(0, IntPtr), CStr(0), 1)
+            lRtn1 = ShellExecuteForExplore(CType(Owner, IntPtr), sOperation, sFile, CType(0, IntPtr), vbNullString, CInt(eShowCmd))
         Else
             lRtn1 = ShellExecute(Owner, sOperation, sFile, sParameters, sDefaultDir, CInt(eShowCmd))
         End If
@@ -513,7 +513,7 @@ Module modOBVATOSubs
 
     Public Function CreatePathDirs(ByVal strPath As String) As Boolean
         On Error Resume Next
-        If System.IO.Directory.Exists(SubSlash(strPath)) Then Exit Function
+        If System.IO.Directory.Exists(SubSlash(strPath)) Then Return True
         strPath = SubSlash(strPath)		'Prepare
         System.IO.Directory.CreateDirectory(strPath)
         Return (Err.Number = 0)
@@ -594,7 +594,7 @@ Module modOBVATOSubs
             p1 = Len(str) \ 2 - 2
             p2 = Len(str) \ 2 - 2
             dummy = str
-            Do While GetTextWidth(dummy, ctrl) + Diffs > ctrl.Width - Pads
+            Do While GetTextWidth(dummy, ctrl) + Diffs > ctrl.Width - Pads And p1 > 0
                 p1 = p1 - 1
                 p2 = p2 - 1
                 dummy = Left(dummy, p1) & DotDotDot & Right(dummy, p2)
@@ -1182,7 +1182,7 @@ Module modOBVATOSubs
             cs.FlushFinalBlock()
             Return Convert.ToBase64String(ms.ToArray())
         Catch exc As Exception
-            Return exc.Message
+            Return ""
         End Try
     End Function
     Public Function Decrypt(ByVal strText As String, ByVal sDecrKey As String) As String
@@ -1207,7 +1207,7 @@ Module modOBVATOSubs
             Dim encoding As System.Text.Encoding = System.Text.Encoding.UTF8
             Return encoding.GetString(ms.ToArray())
         Catch exc As Exception
-            Return exc.Message
+            Return ""
         End Try
     End Function
 
@@ -1295,11 +1295,12 @@ Module modOBVATOSubs
         Dim SW As System.IO.StreamWriter
 
         SaveTextFile = False
-        If System.IO.File.Exists(strFName) Then Kill(strFName)
         Try
-            If Not ec Is Nothing Then SW = New System.IO.StreamWriter(strFName, True, ec) Else SW = New System.IO.StreamWriter(strFName)
+            If Not ec Is Nothing Then SW = New System.IO.StreamWriter(strFName & ".tmp", False, ec) Else SW = New System.IO.StreamWriter(strFName & ".tmp")
             SW.Write(strData)
             SW.Close()
+            If System.IO.File.Exists(strFName) Then Kill(strFName)
+            Rename(strFName & ".tmp", strFName)
             SaveTextFile = True
         Catch exc As Exception
             MsgBox("SaveTextFile: " & exc.Message, vbExclamation, "Oops ;)")
@@ -1342,9 +1343,9 @@ Module modOBVATOSubs
 
     Public Function VarPtr(ByVal o As Object) As IntPtr
         Dim gcHandle As System.Runtime.InteropServices.GCHandle
-        Dim retVal As Int32
+        Dim retVal As IntPtr
         gcHandle = System.Runtime.InteropServices.GCHandle.Alloc(o, System.Runtime.InteropServices.GCHandleType.Pinned)
-        retVal = gcHandle.AddrOfPinnedObject.ToInt32
+        retVal = gcHandle.AddrOfPinnedObject
         gcHandle.Free()
         Return retVal
     End Function
@@ -1469,6 +1470,7 @@ Module modOBVATOSubs
             blnFound = False
         Finally
             If Not blnFound Then
+                SwitchToAddIn = False
                 intRet = MsgBoxEx("Das Add-In '" & strNames(0) & "' wurde nicht gefunden - möchten Sie weitere Informationen dazu anzeigen und es ggf. herunterladen und installieren?",
                                   New Object() {"Webseite aufrufen", "Zurück zu " & GetApplicationName()}, eIcons.vbExclamation, 0, 0, False,
                                   "Wechseln zu einem anderen Add-In:", "", "", -1, -1, 0)
@@ -1499,7 +1501,9 @@ Module modOBVATOSubs
     Public Declare Function SetTimer Lib "user32" (ByVal hWnd As IntPtr, ByVal nIDEvent As Integer, ByVal uElapse As Integer, ByVal lpTimer As dSchedMouseclickTimerProc) As Integer
     Public Declare Function KillTimer Lib "user32" (ByVal hWnd As IntPtr, ByVal nIDEvent As Integer) As Integer
 
-    Public Delegate Sub dSchedMouseclickTimerProc()
+    Public Delegate Sub dSchedMouseclickTimerProc(ByVal hWnd As IntPtr, ByVal uMsg As Integer, ByVal nIDEvent As IntPtr, ByVal dwTime As Integer)
+    ' Kept here so that the timer's callback is not collected while the timer runs.
+    Private SchedMouseclickTimer As dSchedMouseclickTimerProc = AddressOf SchedMouseclickTimerProc
 
     Public Sub SchedMouseclickTimerProc()
         KillTimer(hWndTimer, idTimer)
@@ -1510,7 +1514,7 @@ Module modOBVATOSubs
         'Assign the window you want to post a message to
         hWndTimer = hWnd
         'Call the API function
-        SetTimer(hWndTimer, idTimer, 20, AddressOf SchedMouseclickTimerProc)
+        SetTimer(hWndTimer, idTimer, 20, SchedMouseclickTimer)
     End Sub
 
     Public Const MOUSEEVENTF_LEFTDOWN As Integer = &H2

@@ -327,7 +327,7 @@ GetAccountsExit:
             If Err.Number <> 0 Then
                 ' Mail registers at RDO with "IPM.Note.DE~MS.SCHEDULE.MEETING.REQUEST"
                 ' Use local object
-                objRDOMail = gobjRDO.GetMessageFromID(objMail.EntryID, objMail.Parent.EntryID)
+                objRDOMail = gobjRDO.GetMessageFromID(objMail.EntryID, objMail.Parent.StoreID)
             End If
         End If
         MapOutlMailToRDOMail = objRDOMail
@@ -339,7 +339,7 @@ GetAccountsExit:
         On Error Resume Next
         objRDOMail = gobjRDO.GetMessageFromID(objPost.EntryID)
         If Err.Number <> 0 Then
-            objRDOMail = gobjRDO.GetMessageFromID(objPost.EntryID, objPost.Parent.EntryID)
+            objRDOMail = gobjRDO.GetMessageFromID(objPost.EntryID, objPost.Parent.StoreID)
         End If
         MapOutlPostToRDOMail = objRDOMail
     End Function    ' MapOutlPostToRDOMail
@@ -483,9 +483,8 @@ ReturnGMA:
     Public Sub AddCategory(ByRef objRDOMail As Redemption.RDOMail, ByVal strCatName As String)
         Try
             Dim s As String = objRDOMail.Categories
-            ' This is a case-insensitive substring test, so a name contained in a longer category
-            ' already on the mail also counts as set and nothing is added.
-            If s IsNot Nothing Then If s.ToLower.Contains(strCatName.ToLower) Then Exit Sub ' If the category is already set, do nothing
+            ' Each category on the mail is compared whole and case-insensitively.
+            If s IsNot Nothing Then If Array.Exists(Split(s.ToLower, ";"), Function(c) Trim(c) = strCatName.ToLower) Then Exit Sub ' If the category is already set, do nothing
             ' Joining examples: "" plus "B" gives "B", "A;" plus "B" gives "A;B", and "A" plus "B"
             ' gives "A;B".
             If s = "" Then s = strCatName : GoTo put

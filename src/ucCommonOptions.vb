@@ -287,7 +287,7 @@ Public Class ucCommonOptions
         If Not MsgBoxJN(theMsg, eIcons.vbQuestion) Then Exit Sub
 
         Kill(strLogPath)
-        PlayWave("SystemAsterisk", 1)
+        If Dir(strLogPath) = "" Then PlayWave("SystemAsterisk", 1)
 
     End Sub
 

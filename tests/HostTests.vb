@@ -140,7 +140,7 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub EMReminderWithoutAddressOrOptionOffSendsNothing()
+    Public Sub EMReminderWithoutAddressOptionOffOrSessionSendsNothing()
         TestHost.Start()
         TestHost.SetOption("SendMail", "1")
         Dim noAddress As RDOAppointmentItem = AddDueAppointment("EM-Spiel Polen - Griechenland")
@@ -152,6 +152,12 @@ Public Class HostTests
         Assert.Empty(SentSubjects())
         Assert.True(noAddress.ReminderSet)
         Assert.True(optionOff.ReminderSet)
+        ' Without the RDO session the mail cannot be sent, and the reminder shows.
+        TestHost.SetOption("SendMail", "1")
+        Dim noSession As RDOAppointmentItem = AddDueAppointment("EM-Spiel Spanien - Italien")
+        modOutlokSubs.ResetRDOs()
+        TestHost.App.Reminders.FireDue()
+        Assert.True(noSession.ReminderSet)
         TestHost.Shutdown()
     End Sub
 

@@ -145,6 +145,7 @@ Public Class LicenceTests
     Public Sub GroupOverviewShowsTheFourGroups()
         TestHost.Start()
         Dim groups As New Dictionary(Of String, String())
+        Dim unsized As New List(Of String)
         WithPlanner(
             Sub(f)
                 ' Only the developer user sees the button; the click does what it does for him.
@@ -155,6 +156,10 @@ Public Class LicenceTests
                         For Each g As String In {"A", "B", "C", "D"}
                             Dim dgv = DirectCast(d.Controls.Find("dgvGroup" & g, True)(0), DataGridView)
                             groups(g) = dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value & " " & r.Cells(2).Value & " " & r.Cells(3).Value)).ToArray()
+                            ' The columns fit their contents: sizing them to all cells again changes no width.
+                            Dim widths = dgv.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Width).ToArray()
+                            dgv.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
+                            unsized.AddRange(dgv.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Width <> widths(c.Index)).Select(Function(c) g & c.Index & ":" & widths(c.Index)))
                         Next
                         d.Close()
                     End Sub)
@@ -163,6 +168,7 @@ Public Class LicenceTests
         Assert.Equal(4, groups.Count)
         Assert.All(groups.Values, Sub(rows) Assert.Equal(6, rows.Length))
         Assert.Equal("Polen -:- Griechenland", groups("A")(0))
+        Assert.Empty(unsized)
         TestHost.Shutdown()
     End Sub
 

@@ -102,7 +102,17 @@ Public Class PlannerListTests
                 ' A team's games and every knockout game its group can lead to.
                 DisplayBuilt(f, f.cmsAllForPlayersX, "Deutschland")
                 Assert.Equal("Alle Spiele 'Deutschland'", f.dbtnDisplay.Text)
-                Assert.Equal({"B", "B", "B", "Viertelfinale 1", "Viertelfinale 2", "Halbfinale 1", "Halbfinale 2", "Finale 1./2."}, Column(f, "dgvGroup"))
+                Dim path As String() = {"B", "B", "B", "Viertelfinale 1", "Viertelfinale 2", "Halbfinale 1", "Halbfinale 2", "Finale 1./2."}
+                Assert.Equal(path, Column(f, "dgvGroup"))
+                ' Placed in the final while the other finalist is open: the final is found from its own code too.
+                Dim final As String = modEMPlaner.arrGames(30)
+                modEMPlaner.arrGames(30) = "31|1.7.2012 20:45|~S2F1|GER|12F|?|-:-"
+                Try
+                    DisplayBuilt(f, f.cmsAllForPlayersX, "Deutschland")
+                    Assert.Equal(path, Column(f, "dgvGroup"))
+                Finally
+                    modEMPlaner.arrGames(30) = final
+                End Try
                 Display(f, f.cmsDispOpenGames)
                 Assert.Equal({"Deutschland", "Niederlande", "Dänemark"}, Column(f, "dgvPlayers1"))
                 Display(f, f.cmsDispAll)

@@ -128,6 +128,12 @@ Namespace Microsoft.Office.Interop.Outlook
                 Return mFolder.EntryID
             End Get
         End Property
+
+        Public ReadOnly Property StoreID As String
+            Get
+                Return mFolder.Store.StoreID
+            End Get
+        End Property
     End Class
 
     Public Class MailItem
