@@ -250,7 +250,7 @@ Public Class AddinModule
         Else
 
             'get the new commandbar
-            cbMenu = DirectCast(gobjOutlook.ActiveExplorer, Outlook.Explorer).CommandBars("Menu Bar")
+            cbMenu = gobjOutlook.ActiveExplorer.CommandBars("Menu Bar")
             For Each ctrlPopup In cbMenu.Controls
                 ' An "DranoNia" popup whose tag differs from this module's own ControlTag belongs
                 ' to another add-in. Our button is added into it rather than creating a second

@@ -384,7 +384,7 @@ lblContinue:
         Dim strProxyURL As String = ""
         Dim strProxy As String
         Dim intAnswer As Integer
-        Dim GetTime05 As Date
+        Dim UpdateTime As Date
         Dim TimeLastUpdate As Date
         Dim MDsplash As Boolean
         Dim sr As StreamReader = Nothing
@@ -478,15 +478,15 @@ lblContinue:
         sr = New StreamReader(localFile)
 
         NewTime = sr.ReadLine()
-        GetTime05 = CDate(NewTime)
+        UpdateTime = CDate(NewTime)
 
         TimeLastUpdate = CDate(GetSetting("DranoNia", "OlEMPlaner2012", "LastUpdate", "1.1.1980"))
-        SaveSetting("DranoNia", "OlEMPlaner2012", "LastUpdate", Format(GetTime05, "General Date"))
+        SaveSetting("DranoNia", "OlEMPlaner2012", "LastUpdate", Format(UpdateTime, "General Date"))
 
-        lblLastUpdate.Text = Format(GetTime05, "General Date")
+        lblLastUpdate.Text = Format(UpdateTime, "General Date")
         DoEvents()
 
-        If GetTime05 > TimeLastUpdate Then
+        If UpdateTime > TimeLastUpdate Then
             'check read file
             If frmSplash IsNot Nothing Then frmSplash.InfoText = "Aktuelle Daten integrieren..."
             DoEvents()

@@ -19,14 +19,14 @@ Partial Public Class frmEMPlaner
         Dim strPlayers As String
         Dim strPlayer As String
         Dim arrGame As Object
-        Dim strSort As String
+        Dim strGame As String
         Dim dgv As KryptonDataGridView
 
         dgv = dgvGames
         dgv.Rows.Clear()
         For i = 0 To MaxGames - 1
-            strSort = arrGames(i)
-            arrGame = Split(strSort, "|")
+            strGame = arrGames(i)
+            arrGame = Split(strGame, "|")
             ' In update mode only games flagged in arrUpdated are listed. MatchUpdate is reset at
             ' the end, so this filter lasts for a single fill.
             If MatchUpdate And Not arrUpdated(i) Then Continue For
@@ -124,13 +124,13 @@ Partial Public Class frmEMPlaner
 
     End Sub
 
-    Private Sub frmWMPlaner_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub frmEMPlaner_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
         On Error Resume Next
         dgvGames.Focus()
 
     End Sub
 
-    Private Sub frmWMPlaner_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmEMPlaner_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         On Error Resume Next
         ' Settings are written only when something marked them as changed.
         If MustSave Then
@@ -144,7 +144,7 @@ Partial Public Class frmEMPlaner
 
     End Sub
 
-    Private Sub frmWMPlaner_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmEMPlaner_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         On Error Resume Next
         ' Stays True until the end of Load, so the whole loading sequence runs with this flag set.
         Startup = True

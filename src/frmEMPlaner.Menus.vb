@@ -300,10 +300,10 @@ Partial Public Class frmEMPlaner
         On Error Resume Next
         Dim strItem, arrSplit
         Dim objTemp As System.Windows.Forms.ToolStripMenuItem
-        Dim intTeam As String
+        Dim strTeamCode As String
 
         ' The cell's Tag holds the team code currently assigned, which gets the check mark below.
-        intTeam = CStr(dgvGames.CurrentCell.Tag)
+        strTeamCode = CStr(dgvGames.CurrentCell.Tag)
 
         arrPlayers.Sort(AddressOf ComparePlayers)
 
@@ -320,7 +320,7 @@ Partial Public Class frmEMPlaner
 
                 objTemp.ImageScaling = ToolStripItemImageScaling.None
 
-                If arrSplit(0) = intTeam Then
+                If arrSplit(0) = strTeamCode Then
                     objTemp.Checked = True
                     objTemp.CheckState = CheckState.Checked
                 End If

@@ -1,8 +1,7 @@
-Imports TaltaNor.modAPI
 Imports System.IO
 Imports System.Runtime.InteropServices
 Imports System.Security.Cryptography
-Imports TaltaNor.modOutlokSubs
+Imports TaltaNor.modOutlookSubs
 Imports TaltaNor.modMsgBoxExInpBoxEx
 Imports TaltaNor.modOBVATOSubs
 Imports TaltaNor.modEMPlaner
@@ -589,8 +588,7 @@ Partial Public Class frmEMPlaner
         ' The row Tag holds the game's index in arrGames. Sorting changes the row positions, so
         ' the visible row number cannot be used.
         Dim bytIDX As Integer = dgvGames.CurrentRow.Tag
-        Dim strX As String = arrGames.Item(bytIDX)
-        Dim strSplit As Object = Split(strX, "|")
+        Dim strX As String
         Dim strHomeTeam As String
         Dim strAwayTeam As String
         Dim strResult As String
@@ -704,7 +702,7 @@ Partial Public Class frmEMPlaner
             ' Only the add-in's own items match, because they carry the Mileage marker. Start is
             ' written with seconds forced to 00, so dtDate must be the exact start minute the item
             ' was saved with. Otherwise nothing is found.
-            strDate = "Start='" & Format(dtDate, "yyyy-MM-dd HH:mm:00") & "' and Mileage='STPEMPlaner2012'"
+            strDate = "Start='" & Format(dtDate, "yyyy-MM-dd HH:mm:00") & "' and Mileage='" & cstrMileage & "'"
 
             ' With strBI the match is narrowed to one game's tag, for example "EMPlaner_07".
             ' Without it, any of the add-in's items starting at that minute can match.

@@ -174,14 +174,14 @@ Module modEMPlaner
 
         Dim sw As StreamWriter = Nothing
         Dim strDat As String
-        Dim ifi As Integer
+        Dim i As Integer
 
         strDat = AppDataPath() & DATFile
         If Dir(strDat) <> vbNullString Then Kill(strDat)
 
         sw = New StreamWriter(strDat)
-        For ifi = 0 To arrGames.Count - 1
-            sw.WriteLine(Encrypt(arrGames(ifi), "EMPlaner"))
+        For i = 0 To arrGames.Count - 1
+            sw.WriteLine(Encrypt(arrGames(i), "EMPlaner"))
         Next
         sw.Close()
         sw = Nothing
@@ -198,16 +198,16 @@ Module modEMPlaner
 
         Dim sr As StreamReader = Nothing
         Dim strDat As String
-        Dim ifi As Integer
-        Dim rdSD As String
+        Dim i As Integer
+        Dim strLine As String
 
         strDat = AppDataPath() & DATFile
         If Dir(strDat) <> vbNullString Then
             sr = New StreamReader(strDat)
-            For ifi = 0 To arrGames.Count - 1
-                rdSD = ""
-                rdSD = Decrypt(sr.ReadLine(), "EMPlaner")
-                If rdSD <> "" Then arrGames(ifi) = rdSD
+            For i = 0 To arrGames.Count - 1
+                strLine = ""
+                strLine = Decrypt(sr.ReadLine(), "EMPlaner")
+                If strLine <> "" Then arrGames(i) = strLine
             Next
             sr.Close()
             sr = Nothing
@@ -341,12 +341,12 @@ Module modEMPlaner
             Dim strProj As String = Left(gstrProgID, InStr(gstrProgID, ".") - 1)
 
             'versuch einmal die Teil1-Klasse-Methode 
-            Dim rmT1 As New System.Resources.ResourceManager(strProj & ".Resources", System.Reflection.Assembly.GetExecutingAssembly())
+            Dim rmProject As New System.Resources.ResourceManager(strProj & ".Resources", System.Reflection.Assembly.GetExecutingAssembly())
 
             ' The base name is the part of gstrProgID before the first dot plus ".Resources". A
             ' ProgID without a dot makes Left fail, which ends in the Catch and returns Nothing.
             ' The lookup uses the culture from GlobalResources.LangCode.
-            res = rmT1.GetObject(ResourceName, New System.Globalization.CultureInfo(GlobalResources.LangCode))
+            res = rmProject.GetObject(ResourceName, New System.Globalization.CultureInfo(GlobalResources.LangCode))
             Return CType(res, Bitmap)
         Catch ex As Exception
             Debug.Print(ex.Message)

@@ -112,7 +112,7 @@ Public Class HostTests
 
     ''' <summary>An appointment with a due reminder, put into the calendar through RDO as the program does.</summary>
     Private Shared Function AddDueAppointment(ByVal subject As String) As RDOAppointmentItem
-        Dim app As RDOAppointmentItem = modOutlokSubs.gobjRDO.GetDefaultFolder(rdoDefaultFolders.olFolderCalendar).Items.Add(1)
+        Dim app As RDOAppointmentItem = modOutlookSubs.gobjRDO.GetDefaultFolder(rdoDefaultFolders.olFolderCalendar).Items.Add(1)
         app.Subject = subject
         app.Start = Now.AddMinutes(5)
         app.ReminderMinutesBeforeStart = 15
@@ -122,7 +122,7 @@ Public Class HostTests
     End Function
 
     Private Shared Function SentSubjects() As String()
-        Return modOutlokSubs.gobjRDO.GetDefaultFolder(rdoDefaultFolders.olFolderSentMail).Items.Cast(Of RDOMail)().Select(Function(m) m.To & ": " & m.Subject).ToArray()
+        Return modOutlookSubs.gobjRDO.GetDefaultFolder(rdoDefaultFolders.olFolderSentMail).Items.Cast(Of RDOMail)().Select(Function(m) m.To & ": " & m.Subject).ToArray()
     End Function
 
     <Fact>
@@ -155,7 +155,7 @@ Public Class HostTests
         ' Without the RDO session the mail cannot be sent, and the reminder shows.
         TestHost.SetOption("SendMail", "1")
         Dim noSession As RDOAppointmentItem = AddDueAppointment("EM-Spiel Spanien - Italien")
-        modOutlokSubs.ResetRDOs()
+        modOutlookSubs.ResetRDOs()
         TestHost.App.Reminders.FireDue()
         Assert.True(noSession.ReminderSet)
         TestHost.Shutdown()
@@ -184,7 +184,7 @@ Public Class HostTests
         AddHandler TestHost.Addin.AddinFinalize, Sub() raised.Add("Finalize")
         host.Close()
         Assert.Equal({"BeginShutdown", "Finalize"}, raised)
-        Assert.Null(modOutlokSubs.gobjRDO)
+        Assert.Null(modOutlookSubs.gobjRDO)
         Assert.Null(modEMPlaner.gobjOutlook)
         Assert.Null(modOBVATOSubs.gobjApplication)
         Assert.Empty(TestHost.App.ActiveExplorer().CommandBars("Menu Bar").Controls)

@@ -5,7 +5,7 @@ Imports Microsoft.Office.Core
 Imports Microsoft.Win32
 Imports System.Runtime.InteropServices
 
-Module modOutlokSubs
+Module modOutlookSubs
 
     Public gobjRDO As Redemption.RDOSession = Nothing
     Public gobjRDOUtils As Redemption.MAPIUtils = Nothing
@@ -42,7 +42,7 @@ Module modOutlokSubs
 
     Public Function GetCatRegKey() As String
         ' Returns the Registry Key for the current Outlook Installation
-        Dim strVer As String = CStr(modOutlokSubs.GetOutlookVersion) & ".0"
+        Dim strVer As String = GetOutlookVersion() & ".0"
         ' For example, version 11 gives "Software\Microsoft\Office\11.0\Outlook\Categories".
         Return "Software\Microsoft\Office\" & strVer & "\Outlook\Categories"
     End Function
@@ -76,11 +76,9 @@ Module modOutlokSubs
         ' list is loaded.
         On Error Resume Next
 
-        Dim A As Boolean = False
         Dim cnt As Integer
         Dim ii As Integer
         Dim OBJ As Object
-        Dim olAPP As Microsoft.Office.Interop.Outlook.Application = Nothing
 
         cntCatList = 0
         ReDim arrCatList(cntCatList)
@@ -139,7 +137,7 @@ Get_Standard_List:
         End If
 
         ' Slot 0 is left out of the sort. Returns True only when at least one category was found.
-        If cntCatList > 0 Then A = QuickSortStrings(arrCatList, 1, cntCatList) : GetCatListFromReg = True
+        If cntCatList > 0 Then QuickSortStrings(arrCatList, 1, cntCatList) : GetCatListFromReg = True
 
     End Function
 
@@ -314,15 +312,15 @@ GetAccountsExit:
 
         ' A mail without an EntryID returns Nothing.
         If objMail.EntryID Is Nothing Then Exit Function
-        Dim strCat As Integer
+        Dim intCat As Integer
         ' Only IPM.Note and IPM.Post are mapped. Every other message class returns Nothing.
         If objMail.MessageClass = "IPM.Note" Or objMail.MessageClass = "IPM.Post" Then
-            strCat = 0
+            intCat = 0
         Else
-            strCat = 1
+            intCat = 1
         End If
 
-        If strCat = 0 Then
+        If intCat = 0 Then
             objRDOMail = gobjRDO.GetMessageFromID(objMail.EntryID)
             If Err.Number <> 0 Then
                 ' Mail registers at RDO with "IPM.Note.DE~MS.SCHEDULE.MEETING.REQUEST"
@@ -366,7 +364,7 @@ GetAccountsExit:
     End Sub
 
     Public Function GetMailAccount(ByVal aMail As Object) As String
-        Dim strPst As String = "???"
+        Dim strAccount As String = "???"
         Dim objRDOMail As Redemption.RDOMail = Nothing
 
         On Error Resume Next
@@ -376,12 +374,12 @@ GetAccountsExit:
         ' A non-empty value from this property is returned at once. An empty one seeds the
         ' fallback (default account, else the first RDO account), and the mail's own account may
         ' override it further down.
-        strPst = gobjRDOUtils.HrGetOneProp(aMail, &H8043001E)
-        If strPst = "" Then
+        strAccount = gobjRDOUtils.HrGetOneProp(aMail, &H8043001E)
+        If strAccount = "" Then
             If GetAccounts() Then
-                strPst = gstrDefAccount
+                strAccount = gstrDefAccount
             Else
-                strPst = gobjRDO.Accounts.Item(1).Name
+                strAccount = gobjRDO.Accounts.Item(1).Name
             End If
         Else
             GoTo ReturnGMA
@@ -407,19 +405,19 @@ GetAccountsExit:
 
         With objRDOMail
             If Not .Account Is Nothing Then
-                strPst = .Account.Name
+                strAccount = .Account.Name
             Else
                 If GetAccounts() Then
-                    strPst = gstrDefAccount
+                    strAccount = gstrDefAccount
                 Else
-                    strPst = gobjRDO.Accounts.Item(1).Name
+                    strAccount = gobjRDO.Accounts.Item(1).Name
                 End If
-                WriteLOG("GMA/RDO: No account found, using default '" & strPst & "'...")
+                WriteLOG("GMA/RDO: No account found, using default '" & strAccount & "'...")
             End If
         End With
 
 ReturnGMA:
-        GetMailAccount = strPst
+        GetMailAccount = strAccount
 
         If Not objRDOMail Is Nothing Then Marshal.ReleaseComObject(objRDOMail)
 
@@ -523,8 +521,8 @@ put:
     ''' </summary>
     Public Function InitRDOs(ByVal strAppDomainPath As String, Optional ByVal objOutl As Microsoft.Office.Interop.Outlook.Application = Nothing) As Object
 
-        Dim free_while_demo32 As String = ""
-        Dim free_while_demo64 As String = ""
+        Dim strDllPath32 As String = ""
+        Dim strDllPath64 As String = ""
 
         On Error Resume Next
 
@@ -533,16 +531,16 @@ put:
 
         ' Temporärer Pfad für den Entwicklungsrechner:
         If NetworkUserName() = "devuser" And InStr(LCase(NetworkComputerName()), "-i5") <> 0 Then
-            free_while_demo32 = "D:\VS 2008\DranoNia\Outlook-Add-Ins\STPRL32.dll"
-            free_while_demo64 = "D:\VS 2008\DranoNia\Outlook-Add-Ins\STPRL64.dll"
+            strDllPath32 = "D:\VS 2008\DranoNia\Outlook-Add-Ins\STPRL32.dll"
+            strDllPath64 = "D:\VS 2008\DranoNia\Outlook-Add-Ins\STPRL64.dll"
         Else
-            free_while_demo32 = AddSlash(strAppDomainPath) & "STPRL32.dll"
-            free_while_demo64 = AddSlash(strAppDomainPath) & "STPRL64.dll"
+            strDllPath32 = AddSlash(strAppDomainPath) & "STPRL32.dll"
+            strDllPath64 = AddSlash(strAppDomainPath) & "STPRL64.dll"
         End If
 
         ' The loader paths must be set before new_RDOSession is created.
-        RedemptionLoader.DllLocation32Bit = free_while_demo32
-        RedemptionLoader.DllLocation64Bit = free_while_demo64
+        RedemptionLoader.DllLocation32Bit = strDllPath32
+        RedemptionLoader.DllLocation64Bit = strDllPath64
 
         Dim txtDLLProblem As String = ""
         Err.Clear()
@@ -551,7 +549,7 @@ put:
             txtDLLProblem = IIf(CurrLang = 0, "Fehler bei Initialisierung der RDO-Schnittstelle: ", "Error initializing RDO interface: ")
             InitRDOs = False
             Beep()
-            MsgBox(txtDLLProblem & Err.Description & vbCrLf & vbCrLf & free_while_demo32 & vbCrLf & free_while_demo64, MsgBoxStyle.Exclamation, txtTitel)
+            MsgBox(txtDLLProblem & Err.Description & vbCrLf & vbCrLf & strDllPath32 & vbCrLf & strDllPath64, MsgBoxStyle.Exclamation, txtTitel)
             GoTo InitRDOsExit
         End If
 
