@@ -300,18 +300,18 @@ Module modOBVATOSubs
     End Function
     Public Function LVScrollBarVisible(ByVal lv As ListView, ByVal CheckHScrollBar As Boolean) As Boolean
         On Error Resume Next
-        Dim GWL_STYLE As Integer
+        Dim intStyle As Integer
 
         If CheckHScrollBar Then
-            GWL_STYLE = GetWindowLong(lv.Handle, -16)
-            If (GWL_STYLE And &H100000) <> 0 Then
+            intStyle = GetWindowLong(lv.Handle, -16)
+            If (intStyle And &H100000) <> 0 Then
                 Return True
             Else
                 Return False
             End If
         Else
-            GWL_STYLE = GetWindowLong(lv.Handle, -16)
-            If (GWL_STYLE And &H200000) <> 0 Then
+            intStyle = GetWindowLong(lv.Handle, -16)
+            If (intStyle And &H200000) <> 0 Then
                 Return True
             Else
                 Return False
@@ -539,18 +539,18 @@ Module modOBVATOSubs
 
     Public Function GetApplicationVersion() As Integer
         On Error Resume Next
-        Dim dblVersion As Integer
+        Dim intVersion As Integer
         Dim strVersion As String
         If gobjApplication Is Nothing Then strVersion = My.Application.Info.Version.ToString Else strVersion = gobjApplication.Version
 
         If Err.Number <> 0 Then
-            dblVersion = -1
+            intVersion = -1
         Else
             If InStr(strVersion, ".") <> 0 Then strVersion = Left(strVersion, InStr(strVersion, ".") - 1)
-            dblVersion = CInt(Val(strVersion))
+            intVersion = CInt(Val(strVersion))
         End If
         Err.Clear()
-        Return dblVersion
+        Return intVersion
     End Function
     Public Function GetApplicationName() As String
         On Error Resume Next
@@ -607,12 +607,10 @@ Module modOBVATOSubs
 
     Public Function GetTextWidth(ByVal sStr As String, ByVal ctrl As Control) As Single
         Dim objGraphics As System.Drawing.Graphics 'Refers to GDI+ Graphics
-        Dim sizeTemp As System.Drawing.SizeF 'Holds a structure with width and height
         objGraphics = ctrl.CreateGraphics
         On Error Resume Next
 
-        sizeTemp = objGraphics.MeasureString(sStr, ctrl.Font)
-        GetTextWidth = sizeTemp.Width
+        GetTextWidth = objGraphics.MeasureString(sStr, ctrl.Font).Width
         objGraphics.Dispose()
         objGraphics = Nothing
 
@@ -757,9 +755,8 @@ Module modOBVATOSubs
     End Sub
     Public Function PlayWave(Optional ByVal lpszName As String = "SystemAsterisk", Optional ByVal dwFlags As Integer = SND_ASYNC) As Object
         ' dwFlags = SND_SYNC Or SND_ASYNC ...
-        Dim Ret As Integer
         On Error Resume Next
-        Ret = PlaySound(lpszName, 0, dwFlags)
+        PlaySound(lpszName, 0, dwFlags)
     End Function
 
     Public Sub NochNicht(Optional ByVal strMsg As String = "")
@@ -961,7 +958,6 @@ Module modOBVATOSubs
         Dim First As Integer
         Dim Last As Integer
         Dim MidValue As Object
-        Dim i As Boolean
         If High > Low Then
             MidValue = arrStrings((Low + High) \ 2)
             First = Low
@@ -982,16 +978,15 @@ Module modOBVATOSubs
                     End If
                 End If
             Loop
-            i = QuickSortStrings(arrStrings, Low, Last)
-            i = QuickSortStrings(arrStrings, First, High)
+            QuickSortStrings(arrStrings, Low, Last)
+            QuickSortStrings(arrStrings, First, High)
         End If
         Return True
     End Function
 
     Public Function GetBuild() As String
         On Error Resume Next
-        Dim dd As String = ""
-        Return (dd)
+        Return ""
     End Function
 
     Public Function GetProgID() As String
@@ -1035,7 +1030,7 @@ Module modOBVATOSubs
             .Title = strTitle   'Caption
 
             If strExt <> "" Then
-                .DefaultExt = CStr(strExt)
+                .DefaultExt = strExt
                 .AddExtension = True
             End If
 
@@ -1043,7 +1038,7 @@ Module modOBVATOSubs
             If strFilter <> "" Then strFilter = strFilter & "|"
             strFilter = strFilter & "Alle Dateien (*.*)|*.*"
 
-            .Filter = CStr(strFilter)
+            .Filter = strFilter
             .FilterIndex = 0
             .InitialDirectory = strPath
             .FileName = FilenameOnly(strFName)	' Allows stripped path
@@ -1086,7 +1081,7 @@ Module modOBVATOSubs
             .Reset()			'Always do this
             .Title = strTitle   'Caption
             If strExt <> "" Then
-                .DefaultExt = CStr(strExt)
+                .DefaultExt = strExt
                 .AddExtension = True
             End If
 
@@ -1094,7 +1089,7 @@ Module modOBVATOSubs
             If strFilter <> "" Then strFilter = strFilter & "|"
             strFilter = strFilter & IIf(CurrLang = 0, "Alle Dateien", "All files") & " (*.*)|*.*"
 
-            .Filter = CStr(strFilter)
+            .Filter = strFilter
             .FilterIndex = 0
             .Multiselect = False
             .SupportMultiDottedExtensions = True
@@ -1110,12 +1105,10 @@ Module modOBVATOSubs
     End Function
 
     Public Sub Delay(ByVal dblSecs As Double)            'Delay routine
-        Dim StartTime As Date		   'used to time Delay
-        Dim EndTime As Date
+        Dim EndTime As Date		   'used to time Delay
         On Error Resume Next
-        EndTime = Now.AddSeconds(1.0# / 86400)
-        StartTime = Now.AddSeconds(1.0# / 86400).AddSeconds(dblSecs)   'Add selected Seconds
-        Do While Now <= StartTime
+        EndTime = Now.AddSeconds(1.0# / 86400).AddSeconds(dblSecs)   'Add selected Seconds
+        Do While Now <= EndTime
             Application.DoEvents()
         Loop
     End Sub
@@ -1319,9 +1312,9 @@ Module modOBVATOSubs
     Public Function DateFromWeek(ByVal nWeek As Integer, ByVal nYear As Integer) As DateTime
         ' KW to date....
         On Error Resume Next
-        Dim mondayThisYear As DateTime = New DateTime(nYear, 1, 4)
-        Dim dayOfWeek As Integer = (CInt(mondayThisYear.DayOfWeek) + 7 - 1) Mod 7 + 1
-        Dim thisYearsFirstMonday As DateTime = mondayThisYear.AddDays(1 - dayOfWeek)
+        Dim fourthOfJanuary As DateTime = New DateTime(nYear, 1, 4)
+        Dim dayOfWeek As Integer = (CInt(fourthOfJanuary.DayOfWeek) + 7 - 1) Mod 7 + 1
+        Dim thisYearsFirstMonday As DateTime = fourthOfJanuary.AddDays(1 - dayOfWeek)
         Return thisYearsFirstMonday.AddDays((nWeek - 1) * 7)
     End Function
 
@@ -1465,7 +1458,7 @@ Module modOBVATOSubs
                     objAddIn.Object.OBVATORunAddIn()
                 End If
             Next
-        Catch Up As Exception
+        Catch ex As Exception
             SwitchToAddIn = False
             blnFound = False
         Finally
