@@ -248,7 +248,7 @@ Partial Public Class frmEMPlaner
             clsAudioControl.SetVolume(CurrVol)
             str = AppDataPath() & "Fanfare.wav"
             If Dir(str) <> "" Then
-                PlayWave(str, 1)
+                PlayWave(str, SND_ASYNC)
             End If
         End If
         Startup = False

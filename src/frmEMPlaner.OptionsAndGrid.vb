@@ -352,7 +352,7 @@ Partial Public Class frmEMPlaner
 
             Exit Do
         Loop
-        PlayWave("SystemAsterisk", 1)
+        PlayWave("SystemAsterisk", SND_ASYNC)
 
     End Sub
 
@@ -468,7 +468,7 @@ Partial Public Class frmEMPlaner
         Dim strSound As String = AppDataPath() & "Fanfare.wav"
 
         If File.Exists(strSound) Then
-            PlayWave(strSound, 1)
+            PlayWave(strSound, SND_ASYNC)
         Else
             Beep()
         End If

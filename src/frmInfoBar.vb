@@ -1,4 +1,3 @@
-Imports System.Runtime.InteropServices
 Public Class frmInfoBar
 
     Private Declare Function SetTimer Lib "user32" _

@@ -97,7 +97,7 @@ Module modMsgBoxExInpBoxEx
         strTmp = GetSetting("DranoNia", "OlEMPlaner2012", "InstallPath", "")
         If strTmp <> "" Then
           strTmp = AddSlash(strTmp) & "Boing.wav"
-          If Dir(strTmp) <> "" Then PlayWave(strTmp, 1) Else Beep()
+          If Dir(strTmp) <> "" Then PlayWave(strTmp, SND_ASYNC) Else Beep()
         Else
           Beep()
         End If
@@ -211,7 +211,7 @@ Module modMsgBoxExInpBoxEx
           Else
             strFN = AddSlash(strFN) & "Oops.wav"
           End If
-          If Dir(strFN) <> "" Then PlayWave(strFN, 1) Else Beep()
+          If Dir(strFN) <> "" Then PlayWave(strFN, SND_ASYNC) Else Beep()
         Else
           Beep()
         End If

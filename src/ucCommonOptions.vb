@@ -40,7 +40,7 @@ Public Class ucCommonOptions
         On Error Resume Next
 
         Dim strLang, strSetting As String
-        Dim intTemp As Integer
+        Dim intTheme As Integer
 
         If CurrLang Then
             strLang = GetSetting("DranoNia", "OlEMPlaner2012", "LangCode", "de-DE")
@@ -63,11 +63,11 @@ Public Class ucCommonOptions
                 Case 1
                     strSetting = "1"
                 Case 2
-                    intTemp = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Office\12.0\Common", "Theme", "1")
-                    strSetting = Choose(intTemp, "2", "3", "4")
+                    intTheme = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Office\12.0\Common", "Theme", "1")
+                    strSetting = Choose(intTheme, "2", "3", "4")
                 Case 4
-                    intTemp = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Office\14.0\Common", "Theme", "1")
-                    strSetting = Choose(intTemp, "5", "6", "7")
+                    intTheme = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Office\14.0\Common", "Theme", "1")
+                    strSetting = Choose(intTheme, "5", "6", "7")
                 Case Else
                     strSetting = "2"
             End Select
@@ -212,22 +212,22 @@ Public Class ucCommonOptions
 
         On Error Resume Next
 
-        Dim strAppPath As String, wsn As Integer
+        Dim strAppPath As String
 
-        SendMessage(btnLOGExplorer.Handle, 8, 0, 0)
+        SendMessage(btnLOGExplorer.Handle, WM_KILLFOCUS, 0, 0)
 
         strAppPath = AppDataPath()
 
-        wsn = Shell("explorer.exe """ & strAppPath & """", AppWinStyle.NormalFocus)
+        Shell("explorer.exe """ & strAppPath & """", AppWinStyle.NormalFocus)
 
     End Sub
     Private Sub btnLOGNotepad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLOGNotepad.Click
 
         On Error Resume Next
 
-        Dim strAppPath As String, strLogPath As String, wsn As Object
+        Dim strAppPath As String, strLogPath As String
 
-        SendMessage(btnLOGNotepad.Handle, 8, 0, 0)
+        SendMessage(btnLOGNotepad.Handle, WM_KILLFOCUS, 0, 0)
 
         strAppPath = AppDataPath()
         strLogPath = strAppPath & "ErrorLOG.txt"
@@ -235,7 +235,7 @@ Public Class ucCommonOptions
         If Dir(strLogPath) = "" Then
             MsgBoxError(IIf(CurrLang = 0, "LOG-Datei nicht gefunden...", "LOG file not found..."), "")
         Else
-            wsn = Shell("notepad.exe """ & strLogPath & """", AppWinStyle.MaximizedFocus)
+            Shell("notepad.exe """ & strLogPath & """", AppWinStyle.MaximizedFocus)
         End If
 
     End Sub
@@ -246,7 +246,7 @@ Public Class ucCommonOptions
         Dim fs As FileStream, sr As StreamReader
         Dim strAppPath As String, strLogPath As String, theContents As String
 
-        SendMessage(btnLOGClipboard.Handle, 8, 0, 0)
+        SendMessage(btnLOGClipboard.Handle, WM_KILLFOCUS, 0, 0)
 
         strAppPath = AppDataPath()
         strLogPath = strAppPath & "ErrorLOG.txt"
@@ -274,7 +274,7 @@ Public Class ucCommonOptions
 
         Dim strAppPath As String, strLogPath As String, theMsg As String
 
-        SendMessage(btnLOGDelete.Handle, 8, 0, 0)
+        SendMessage(btnLOGDelete.Handle, WM_KILLFOCUS, 0, 0)
 
         strAppPath = AppDataPath()
         strLogPath = strAppPath & "ErrorLOG.txt"
@@ -287,7 +287,7 @@ Public Class ucCommonOptions
         If Not MsgBoxJN(theMsg, eIcons.vbQuestion) Then Exit Sub
 
         Kill(strLogPath)
-        If Dir(strLogPath) = "" Then PlayWave("SystemAsterisk", 1)
+        If Dir(strLogPath) = "" Then PlayWave("SystemAsterisk", SND_ASYNC)
 
     End Sub
 
