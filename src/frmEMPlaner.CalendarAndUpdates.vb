@@ -15,7 +15,7 @@ Partial Public Class frmEMPlaner
     Public Sub InsToCal(UpdatesOnly As Boolean)
         Dim Oap As RDOAppointmentItem = Nothing
         Dim strTmp As String
-        Dim MyArr As Object
+        Dim arrGame As Object
         Dim NewApps As Integer
         Dim UpdatedApps As Integer
         Dim Selected As Boolean
@@ -64,9 +64,9 @@ Partial Public Class frmEMPlaner
 
             strTmp = arrGames.Item(i)
 
-            MyArr = Split(strTmp, "|")
+            arrGame = Split(strTmp, "|")
 
-            dtUTC = MyArr(1)
+            dtUTC = arrGame(1)
 
             If cbTimeZone.Checked Then
                 'dtUTC expects time in UTC-0, convert to local time
@@ -99,16 +99,16 @@ Partial Public Class frmEMPlaner
 
                 .Start = dtLocal
                 .Duration = 105
-                .Subject = "EM-Spiel " & GetPlayersName(MyArr(2)) & " - " & GetPlayersName(MyArr(3))
+                .Subject = "EM-Spiel " & GetPlayersName(arrGame(2)) & " - " & GetPlayersName(arrGame(3))
                 .Location = GetGameLocation(i + 1)
                 WriteLOG("InsCal: " & .Subject & ", " & Format(.Start, "General Date") & ", " & .Mileage & ", " & .BillingInformation)
 
                 strTXbegins = ""
-                If MyArr(6) <> "-:-" Then
-                    strTXbegins = vbCrLf & "Ergebnis der Begegnung: " & MyArr(6)
+                If arrGame(6) <> "-:-" Then
+                    strTXbegins = vbCrLf & "Ergebnis der Begegnung: " & arrGame(6)
                 Else
-                    If MyArr(5) <> "?" Then
-                        Select Case MyArr(5)
+                    If arrGame(5) <> "?" Then
+                        Select Case arrGame(5)
                             Case "ARD"
                                 strTXbegins = "von der"
                             Case "ZDF"
@@ -119,7 +119,7 @@ Partial Public Class frmEMPlaner
                                 strTXbegins = "auf"
                         End Select
 
-                        strTXbegins = vbCrLf & "Das Spiel wird " & strTXbegins & " " & MyArr(5) & " übertragen."
+                        strTXbegins = vbCrLf & "Das Spiel wird " & strTXbegins & " " & arrGame(5) & " übertragen."
                     End If
                 End If
 
@@ -190,7 +190,7 @@ lblContinue:
     Private Sub btnDelFromCal_Click(sender As System.Object, e As System.EventArgs) Handles btnDelFromCal.Click
         Dim Oap As RDOAppointmentItem = Nothing
         Dim strTmp As String
-        Dim MyArr As Object
+        Dim arrGame As Object
         Dim AppsDeleted As Integer
         Dim Selected As Boolean
         Dim i As Integer
@@ -236,9 +236,9 @@ lblContinue:
 
             strTmp = arrGames.Item(i)
 
-            MyArr = Split(strTmp, "|")
+            arrGame = Split(strTmp, "|")
 
-            dtUTC = MyArr(1)
+            dtUTC = arrGame(1)
 
             If cbTimeZone.Checked Then
                 'dtUTC expects time in UTC-0, convert to local time

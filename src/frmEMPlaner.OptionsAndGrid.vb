@@ -57,7 +57,7 @@ Partial Public Class frmEMPlaner
         Dim intResp As Integer
         Dim appTMP As Redemption.RDOAppointmentItem = Nothing
         Dim strMsg As String
-        Dim strSplit As Object
+        Dim arrGame As Object
         Dim intMinutes As Integer
         Dim intItemCount As Integer = 0
         Dim lngCount As Integer
@@ -89,9 +89,9 @@ Partial Public Class frmEMPlaner
 
             strMsg = arrGames.Item(lngCount)
 
-            strSplit = Split(strMsg, "|")
+            arrGame = Split(strMsg, "|")
             ' Field 1 of each "|"-separated game record is the start time in UTC.
-            dtUTC = strSplit(1)
+            dtUTC = arrGame(1)
 
             If cbTimeZone.Checked Then
                 ' The local start is rebuilt exactly as when the games were entered. For example,
@@ -587,7 +587,7 @@ Partial Public Class frmEMPlaner
 
         ' The row Tag holds the game's index in arrGames. Sorting changes the row positions, so
         ' the visible row number cannot be used.
-        Dim bytIDX As Integer = dgvGames.CurrentRow.Tag
+        Dim intGameIdx As Integer = dgvGames.CurrentRow.Tag
         Dim strX As String
         Dim strHomeTeam As String
         Dim strAwayTeam As String
@@ -617,7 +617,7 @@ Partial Public Class frmEMPlaner
             dgvGames.CurrentCell.Value = strResult
             ' Field 6 of the game record holds the result and field 5 the TV station. Both are
             ' written to the record and to the grid, then saved.
-            UpdateGameData(bytIDX, 6, strResult)
+            UpdateGameData(intGameIdx, 6, strResult)
             SaveData()
 
         ElseIf e.ColumnIndex = dgvTV.Index Then
@@ -633,7 +633,7 @@ Partial Public Class frmEMPlaner
             ' That is why the code is read back from Tag.
             dgvGames.CurrentCell.Tag = strStation
             dgvGames.CurrentCell.Value = GetResImage(strStation)
-            UpdateGameData(bytIDX, 5, strStation)
+            UpdateGameData(intGameIdx, 5, strStation)
             SaveData()
 
         Else
